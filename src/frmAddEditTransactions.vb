@@ -121,7 +121,7 @@ Public Class frmAddEditTransactions
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub MyTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MyTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbOpID.TextChanged, cbSerialNo.TextChanged, cbRef.TextChanged, cbLocation.TextChanged, cbItem.TextChanged, cbStatus.TextChanged
         btnOk.Enabled = CheckEntry()
     End Sub
 

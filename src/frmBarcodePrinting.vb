@@ -471,13 +471,13 @@ Public Class frmBarcodePrinting
 
     End Sub
 
-    Private Sub tbCopies_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tbCopies_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbCopies.GotFocus
 
         Me.tbCopies.SelectAll()
 
     End Sub
 
-    Private Sub tbCopies_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub tbCopies_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tbCopies.KeyPress
 
         If Asc(e.KeyChar) = Keys.Back Then
             Exit Sub

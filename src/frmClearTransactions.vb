@@ -134,7 +134,7 @@ Public Class frmClearTransactions
         If cbOpID.Enabled = True Then
             If Not cbOpID.Text = "" Then
                 [Operator] = IIf(cbOpID.Text.Contains("*") = False, "=", "Like")
-                Filter &= IIf(Filter = "", "", " AND ") & "Transactions.OPID " & [Operator] & " '" & cbOpID.Text.Replace("'", "''") & "'"
+                Filter &= IIf(Filter = "", "", " AND ") & "Transactions.OperatorCode " & [Operator] & " '" & cbOpID.Text.Replace("'", "''") & "'"
             End If
         End If
 
@@ -158,7 +158,7 @@ Public Class frmClearTransactions
         If cbStatus.Enabled = True Then
             If Not cbStatus.Text = "" Then
                 [Operator] = IIf(cbStatus.Text.Contains("*") = False, "=", "Like")
-                Filter &= IIf(Filter = "", "", " AND ") & "Transactions.Status " & [Operator] & " '" & cbStatus.Text.Replace("'", "''") & "'"
+                Filter &= IIf(Filter = "", "", " AND ") & "Transactions.StatusCode " & [Operator] & " '" & cbStatus.Text.Replace("'", "''") & "'"
             End If
         End If
 
