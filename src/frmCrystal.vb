@@ -1,0 +1,3 @@
+Public Class frmCrystal
+
+End Class
