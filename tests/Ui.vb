@@ -1,0 +1,105 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs test code on one UI thread, as the program runs, and answers the modal windows it opens:
+''' a WinForms timer on that thread ticks inside each modal loop and finds the new window.
+''' </summary>
+Public Module Ui
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private UiThread As Thread
+    Private Seen As New HashSet(Of Form)
+    Private Handlers As New Queue(Of Action(Of Form))
+
+    ''' <summary>Message boxes seen during the last Run, as "caption: text".</summary>
+    Public Messages As New List(Of String)
+    ''' <summary>Answers for the next message boxes, in order; without one a box gets its first button.</summary>
+    Public Answers As New Queue(Of DialogResult)
+
+    ''' <summary>
+    ''' Runs body on the UI thread. Each other modal window that opens is handed to the next
+    ''' handler, or cancelled when none is left.
+    ''' </summary>
+    Public Sub Run(ByVal body As Action, ByVal ParamArray handlers() As Action(Of Form))
+        If UiThread Is Nothing Then
+            UiThread = New Thread(Sub()
+                                      Do
+                                          Work.Take()()
+                                      Loop
+                                  End Sub)
+            UiThread.IsBackground = True
+            UiThread.SetApartmentState(ApartmentState.STA)
+            UiThread.Start()
+        End If
+        Ui.Handlers = New Queue(Of Action(Of Form))(handlers)
+        Messages.Clear()
+        Seen.Clear()
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEvent(False)
+        Work.Add(Sub()
+                     Dim t As New Windows.Forms.Timer With {.Interval = 50}
+                     AddHandler t.Tick, AddressOf Tick
+                     t.Start()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         t.Stop()
+                         t.Dispose()
+                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                             f.Dispose()
+                         Next
+                         done.Set()
+                     End Try
+                 End Sub)
+        done.WaitOne()
+        Answers.Clear()
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString, failure)
+    End Sub
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible OrElse Not f.Modal OrElse Seen.Contains(f) Then Continue For
+            Seen.Add(f)
+            Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If text IsNot Nothing Then
+                Messages.Add(f.Text & ": " & CStr(text.GetValue(f)))
+                Dim buttons() As Button = f.GetType.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                Dim answer As DialogResult = IIf(Answers.Count > 0, Answers.Dequeue, buttons(0).DialogResult)
+                f.BeginInvoke(Sub() f.DialogResult = answer)
+            ElseIf Handlers.Count > 0 Then
+                Dim handler As Action(Of Form) = Handlers.Dequeue
+                f.BeginInvoke(Sub() handler(f))
+            Else
+                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The program's data folder, where the INI, licence and default database live.</summary>
+    Public Function DataDir() As String
+        With Global.DallaRex.My.MyProject.Application.Info
+            Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), .CompanyName, .AssemblyName)
+        End With
+    End Function
+
+    ''' <summary>Starts a test from a new INI file and an empty default database, as DEMO.</summary>
+    Public Sub Fresh()
+        CloseDB()
+        If IO.Directory.Exists(DataDir) Then IO.Directory.Delete(DataDir, True)
+        ReadINIfile()
+        LicenceInfo = New LicenceStructure With {.Demo = True}
+    End Sub
+
+    ''' <summary>Runs a query on the current database and gives back its rows.</summary>
+    Public Function Query(ByVal sql As String) As DataTable
+        OpenDB()
+        Dim t As New DataTable
+        Using da As New System.Data.SqlServerCe.SqlCeDataAdapter(sql, cn_SQLCE)
+            da.Fill(t)
+        End Using
+        Return t
+    End Function
+End Module
