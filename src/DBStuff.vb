@@ -110,9 +110,9 @@ Public Module DBStuff
         Return True
     End Function
 
-    Public Sub ClearTable(ByVal table As String)
-        Run("DELETE FROM " & table)
-    End Sub
+    Public Function ClearTable(ByVal table As String) As Boolean
+        Return Run("DELETE FROM " & table) <> -1
+    End Function
 
     Public Function DeleteIDX(ByVal IDX As String, ByVal table As String) As Boolean
         Return Run("DELETE FROM " & table & " WHERE [IDX] = @P0", IDX) <> -1
