@@ -67,18 +67,37 @@ Public Module Ui
             If text IsNot Nothing Then
                 Messages.Add(f.Text & ": " & CStr(text.GetValue(f)))
                 Dim buttons() As Button = f.GetType.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                Dim answer As DialogResult = IIf(Answers.Count > 0, Answers.Dequeue, buttons(0).DialogResult)
-                f.BeginInvoke(Sub() f.DialogResult = answer)
+                Dim answer As DialogResult = If(Answers.Count > 0, Answers.Dequeue, buttons(0).DialogResult)
+                Later(Sub() buttons.First(Function(b) b.DialogResult = answer).PerformClick())
             ElseIf Handlers.Count > 0 Then
                 Dim handler As Action(Of Form) = Handlers.Dequeue
-                f.BeginInvoke(Sub() handler(f))
+                Later(Sub() handler(f))
             Else
-                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+                Later(Sub() f.DialogResult = DialogResult.Cancel)
             End If
         Next
     End Sub
 
+    ' Runs action from a timer of its own, so that the modal windows it opens are answered too.
+    Private Sub Later(ByVal action As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 10}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               action()
+                           End Sub
+        t.Start()
+    End Sub
+
     ''' <summary>The program's data folder, where the INI, licence and default database live.</summary>
+    Public Function IniPath() As String
+        Return IO.Path.Combine(DataDir, Global.DallaRex.My.MyProject.Application.Info.AssemblyName & ".INI")
+    End Function
+
+    ''' <summary>The section of the program's parameters in the INI file.</summary>
+    Public Function Section() As String
+        Return Global.DallaRex.My.MyProject.Application.Info.AssemblyName & " Parameters"
+    End Function
+
     Public Function DataDir() As String
         With Global.DallaRex.My.MyProject.Application.Info
             Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), .CompanyName, .AssemblyName)

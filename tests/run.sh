@@ -8,7 +8,7 @@ runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 out=tests/bin/Debug/net48
 rm -f "$out/results.xml"
 export MONO_IOMAP=all
-xvfb-run -a mono "$runner" "$out/DallaRex.Tests.dll" -parallel none -noshadow -xml "$out/results.xml" "$@"
+xvfb-run -a mono --debug "$runner" "$out/DallaRex.Tests.dll" -parallel none -noshadow -xml "$out/results.xml" "$@"
 total=$(grep -o 'total="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 errors=$(grep -o 'errors="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
