@@ -73,4 +73,19 @@ Public Class StartTests
         Assert.EndsWith(": Invalid release code!", Messages(0))
         Assert.False(IO.File.Exists(IO.Path.Combine(DataDir, "DallaRex.LIC")))
     End Sub
+    <Fact>
+    Public Sub AboutShowsTheProductAsDemo()
+        Fresh()
+        Run(Sub()
+                Using main As New frmMain
+                    main.Show()
+                    main.AboutToolStripMenuItem.PerformClick()
+                End Using
+            End Sub,
+            Sub(about)
+                Dim f As AboutBox1 = about
+                Assert.Equal("VALVONIA-Logger - Single User - DEMO", f.lblApplicationTitle.Text)
+                f.cmdContinue.PerformClick()
+            End Sub)
+    End Sub
 End Class
