@@ -1,0 +1,186 @@
+Imports System.Data.SqlServerCe
+
+''' <summary>Clear Items / Transactions > Selected, Tools > Options and the database rules under them.</summary>
+Public Class OptionsTests
+
+    Private Shared Dir, Ini, Sec As String
+
+    ' Fresh on the UI thread: there My.Application.Info names the program's own data folder
+    ' (DallaRex/DallaRex), which frmMain and the forms read and write; on the test thread it names
+    ' DallaRex.Tests/DallaRex.Tests.
+    Private Shared Sub Start()
+        Run(Sub()
+                Fresh()
+                Dir = DataDir() : Ini = IniPath() : Sec = Section()
+            End Sub)
+    End Sub
+
+    Private Shared Sub Trx(ByVal op As String, ByVal status As String, ByVal dts As Date, Optional ByVal serial As String = "", Optional ByVal ref As String = "", Optional ByVal location As String = "", Optional ByVal item As String = "")
+        Assert.True(AddTransaction("", "", op, serial, ref, location, item, status, dts))
+    End Sub
+
+    Private Shared Function Codes(ByVal sql As String) As String
+        Return String.Join(",", Query(sql).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+    End Function
+
+    ' Shows the main window and clicks the menu item; the dialog it opens goes to handler.
+    Private Shared Sub FromMenu(ByVal item As Func(Of frmMain, ToolStripMenuItem), ByVal handler As Action(Of Form))
+        Run(Sub()
+                Dim main As New frmMain
+                main.Show()
+                item(main).PerformClick()
+                main.Close()
+            End Sub, handler)
+    End Sub
+
+    <Fact>
+    Public Sub ClearSelectedItemsDeletesTheMatchingItems()
+        Start()
+        Run(Sub()
+                Assert.True(AddItem("", "A1", "", "RED", "", "", ""))
+                Assert.True(AddItem("", "A2", "", "BLUE", "", "", ""))
+                Assert.True(AddItem("", "B1", "", "RED", "", "", ""))
+            End Sub)
+        FromMenu(Function(m) m.ClearSelectedItemsToolStripMenuItem1,
+                 Sub(d)
+                     Dim f As frmClearItems = d
+                     f.cbAF1.Text = "RED"
+                     f.btnOK.PerformClick()
+                 End Sub)
+        Assert.Equal({"Clear Items Result: 2 records deleted."}, Messages)
+        Assert.Equal("A2", Codes("SELECT ItemCode FROM Items"))
+    End Sub
+
+    <Fact>
+    Public Sub ClearSelectedTransactionsByOperatorStatusAndDateRange()
+        Start()
+        Run(Sub()
+                Trx("OP1", "ST1", #12/15/2026 2:30:05 PM#, "deleted")
+                Trx("OP2", "ST1", #12/15/2026 2:30:05 PM#, "other-op")
+                Trx("OP1", "ST2", #12/15/2026 2:30:05 PM#, "other-status")
+                Trx("OP1", "ST1", #12/15/2026 2:30:06 PM#, "after-finish")
+                Trx("OP1", "ST1", #12/15/2026 1:59:59 PM#, "before-start")
+                Trx("OP1", "ST1", #12/15/2026 2:15:00 AM#, "morning")
+            End Sub)
+        FromMenu(Function(m) m.ClearSelectedTRX_ToolStripMenuItem,
+                 Sub(d)
+                     Dim f As frmClearTransactions = d
+                     f.cbOpID.Text = "OP1"
+                     f.cbStatus.Text = "ST1"
+                     ' A date without its time leaves OK disabled.
+                     f.dtpStartDate.Value = #12/15/2026#
+                     Assert.False(f.btnOK.Enabled)
+                     f.dtpStartTime.Value = #12/15/2026 2:00:00 PM#
+                     f.dtpFinishDate.Value = #12/15/2026#
+                     f.dtpFinishTime.Value = #12/15/2026 2:30:05 PM#
+                     Assert.True(f.btnOK.Enabled)
+                     f.btnOK.PerformClick()
+                 End Sub)
+        Assert.Equal({"Clear Transactions Result: 1 record deleted."}, Messages)
+        Assert.Equal("after-finish,before-start,morning,other-op,other-status", Codes("SELECT SerialNo FROM Transactions ORDER BY SerialNo"))
+    End Sub
+
+    <Fact>
+    Public Sub OptionsCreatesADatabaseAndOkChecksTheFile()
+        Start()
+        Dim file As String = IO.Path.Combine(Dir, "new.sdf")
+        Run(Sub()
+                Assert.True(DBStuff.CreateDB_SQLCE(file))
+                Assert.False(DBStuff.CreateDB_SQLCE(file))
+            End Sub)
+        Assert.Equal({"Create database error: Database already exists at specified location!"}, Messages)
+        Dim missing As String = IO.Path.Combine(Dir, "missing.sdf")
+        FromMenu(Function(m) m.OptionsToolStripMenuItem,
+                 Sub(d)
+                     Dim f As frmOptions = d
+                     Assert.Equal({"SQL Server Compact Edition"}, f.cbServerType.Items.Cast(Of String))
+                     f.txtDBPath.Text = missing
+                     f.btnOK.PerformClick()
+                     Assert.EndsWith("VALVONIA-LOGGER.sdf", New IniFile(Ini).GetString(Sec, "SQLCE_DBPath", ""))
+                     f.txtDBPath.Text = file
+                     f.btnOK.PerformClick()
+                 End Sub)
+        Assert.Equal({"Configuration Options Error: Database does not exist at specified location!"}, Messages)
+        Assert.False(IO.File.Exists(missing))
+        Assert.Equal(file, New IniFile(Ini).GetString(Sec, "SQLCE_DBPath", ""))
+        ' The new database has the whole schema.
+        Assert.Equal(0, Query("SELECT IDX, Ref, ManualEntry FROM Transactions").Rows.Count)
+        Assert.Equal(0, Query("SELECT AF4 FROM Items").Rows.Count)
+        Start() ' The shared INI goes back to the default database.
+    End Sub
+
+    <Fact>
+    Public Sub RepairUpdatesAnOlderDatabaseAndShrinkKeepsItsRows()
+        Start()
+        Dim file As String = IO.Path.Combine(Dir, "old.sdf")
+        Using engine As New SqlCeEngine("Data Source=" & file)
+            engine.CreateDatabase()
+        End Using
+        Using cn As New SqlCeConnection("Data Source=" & file), cmd As New SqlCeCommand("", cn)
+            cn.Open()
+            For Each sql As String In {"CREATE TABLE Transactions (IDX nvarchar(50) NOT NULL PRIMARY KEY, recIDX nvarchar(50), OperatorCode nvarchar(50), SerialNo nvarchar(50), LocationCode nvarchar(50), ItemCode nvarchar(50), StatusCode nvarchar(50), DTS datetime)",
+                                       "INSERT INTO Transactions (IDX, OperatorCode) VALUES ('1', 'OLD')"}
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        Dim garbage As String = IO.Path.Combine(Dir, "garbage.sdf")
+        IO.File.WriteAllText(garbage, New String("x"c, 4096))
+        Run(Sub()
+                ' As btnRepair: repair, then the structure update; then btnShrink.
+                Assert.True(DBStuff.RepairDB_SQLCE(file))
+                Assert.True(DBStuff.UpdateDBStructure_SQLCE(file))
+                Assert.True(DBStuff.UpdateDBStructure_SQLCE(file))
+                Assert.True(DBStuff.ShrinkDB_SQLCE(file))
+                Assert.Empty(Messages)
+                Assert.False(DBStuff.RepairDB_SQLCE(garbage))
+            End Sub)
+        Assert.Single(Messages)
+        Assert.StartsWith("Repair database error: ", Messages(0))
+        config.SQLCE_DBPath = file
+        Dim row As DataRow = Query("SELECT OperatorCode, Ref, ManualEntry, ManualEdit FROM Transactions").Rows(0)
+        Assert.Equal({"OLD", "", "0", "0"}, row.ItemArray.Select(Function(v) v.ToString))
+        Assert.Equal(0, Query("SELECT StatusCode FROM Status").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DateLiteralsCompareByValue()
+        Start()
+        Run(Sub() Trx("OP1", "ST1", #12/15/2026 2:30:05 PM#))
+        Dim hits As DataRow = Query("SELECT " &
+            "SUM(CASE WHEN DTS >= '2026-12-15  00:00:00 AM' AND DTS <= '2026-12-15  11:59:59 PM' THEN 1 ELSE 0 END), " &
+            "SUM(CASE WHEN DTS = '2026-12-15 02:30:05 PM' THEN 1 ELSE 0 END), " &
+            "SUM(CASE WHEN DTS >= '2026-12-16  00:00:00 AM' AND DTS <= '2026-12-16  11:59:59 PM' THEN 1 ELSE 0 END), " &
+            "SUM(CASE WHEN DTS >= '2026-12-14  00:00:00 AM' AND DTS <= '2026-12-14  11:59:59 PM' THEN 1 ELSE 0 END), " &
+            "SUM(CASE WHEN DTS = '2026-12-15 02:30:05 AM' THEN 1 ELSE 0 END) FROM Transactions").Rows(0)
+        Assert.Equal({"1", "1", "0", "0", "0"}, hits.ItemArray.Select(Function(v) v.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub LoadComboListsTheColumnOfItsNameSortedDistinctAndNotEmpty()
+        Start()
+        Dim lists As New List(Of String)
+        Run(Sub()
+                Dim idx As String = ""
+                AddOperator(idx, "OPB", "") : AddOperator(idx, "OPA", "")
+                AddLocation(idx, "L2", "") : AddLocation(idx, "L1", "")
+                AddStatus(idx, "S1", "")
+                AddItem(idx, "I2", "", "x", "", "a3", "a4") : AddItem(idx, "I1", "", "x", "y", "", "")
+                Trx("T2", "TS", Date.MinValue, "SN2", "R1", "TL", "TI")
+                Trx("T1", "TS", Date.MinValue, "SN1", "", "TL", "TI")
+                Trx("T1", "", Date.MinValue, "", "R1", "", "")
+                For Each load As String In {"cbOPID:", "cbOpID:Transactions", "cbSerialNo:", "cbRef:", "cbLocation:", "cbLocation:Transactions",
+                                            "cbItem:", "cbItem:Transactions", "cbAF1:", "cbAF2:", "cbAF3:", "cbAF4:", "cbStatus:", "cbStatus:Transactions"}
+                    Dim parts() As String = load.Split(":"c)
+                    Using c As New ComboBox With {.Name = parts(0)}
+                        LoadCombo(c, "typed", parts(1))
+                        Assert.Equal("typed", c.Text)
+                        lists.Add(load & "=" & String.Join(",", c.Items.Cast(Of String)))
+                    End Using
+                Next
+            End Sub)
+        Assert.Empty(Messages)
+        Assert.Equal({"cbOPID:=OPA,OPB", "cbOpID:Transactions=T1,T2", "cbSerialNo:=SN1,SN2", "cbRef:=R1", "cbLocation:=L1,L2", "cbLocation:Transactions=TL",
+                      "cbItem:=I1,I2", "cbItem:Transactions=TI", "cbAF1:=x", "cbAF2:=y", "cbAF3:=a3", "cbAF4:=a4", "cbStatus:=S1", "cbStatus:Transactions=TS"}, lists)
+    End Sub
+End Class
