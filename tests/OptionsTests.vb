@@ -3,18 +3,6 @@ Imports System.Data.SqlServerCe
 ''' <summary>Clear Items / Transactions > Selected, Tools > Options and the database rules under them.</summary>
 Public Class OptionsTests
 
-    Private Shared Dir, Ini, Sec As String
-
-    ' Fresh on the UI thread: there My.Application.Info names the program's own data folder
-    ' (DallaRex/DallaRex), which frmMain and the forms read and write; on the test thread it names
-    ' DallaRex.Tests/DallaRex.Tests.
-    Private Shared Sub Start()
-        Run(Sub()
-                Fresh()
-                Dir = DataDir() : Ini = IniPath() : Sec = Section()
-            End Sub)
-    End Sub
-
     Private Shared Sub Trx(ByVal op As String, ByVal status As String, ByVal dts As Date, Optional ByVal serial As String = "", Optional ByVal ref As String = "", Optional ByVal location As String = "", Optional ByVal item As String = "")
         Assert.True(AddTransaction("", "", op, serial, ref, location, item, status, dts))
     End Sub
@@ -35,7 +23,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub ClearSelectedItemsDeletesTheMatchingItems()
-        Start()
+        Fresh()
         Run(Sub()
                 Assert.True(AddItem("", "A1", "", "RED", "", "", ""))
                 Assert.True(AddItem("", "A2", "", "BLUE", "", "", ""))
@@ -53,7 +41,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub ClearSelectedTransactionsByOperatorStatusAndDateRange()
-        Start()
+        Fresh()
         Run(Sub()
                 Trx("OP1", "ST1", #12/15/2026 2:30:05 PM#, "deleted")
                 Trx("OP2", "ST1", #12/15/2026 2:30:05 PM#, "other-op")
@@ -82,37 +70,37 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub OptionsCreatesADatabaseAndOkChecksTheFile()
-        Start()
-        Dim file As String = IO.Path.Combine(Dir, "new.sdf")
+        Fresh()
+        Dim file As String = IO.Path.Combine(DataDir, "new.sdf")
         Run(Sub()
                 Assert.True(DBStuff.CreateDB_SQLCE(file))
                 Assert.False(DBStuff.CreateDB_SQLCE(file))
             End Sub)
         Assert.Equal({"Create database error: Database already exists at specified location!"}, Messages)
-        Dim missing As String = IO.Path.Combine(Dir, "missing.sdf")
+        Dim missing As String = IO.Path.Combine(DataDir, "missing.sdf")
         FromMenu(Function(m) m.OptionsToolStripMenuItem,
                  Sub(d)
                      Dim f As frmOptions = d
                      Assert.Equal({"SQL Server Compact Edition"}, f.cbServerType.Items.Cast(Of String))
                      f.txtDBPath.Text = missing
                      f.btnOK.PerformClick()
-                     Assert.EndsWith("VALVONIA-LOGGER.sdf", New IniFile(Ini).GetString(Sec, "SQLCE_DBPath", ""))
+                     Assert.EndsWith("VALVONIA-LOGGER.sdf", New IniFile(IniPath).GetString(Section, "SQLCE_DBPath", ""))
                      f.txtDBPath.Text = file
                      f.btnOK.PerformClick()
                  End Sub)
         Assert.Equal({"Configuration Options Error: Database does not exist at specified location!"}, Messages)
         Assert.False(IO.File.Exists(missing))
-        Assert.Equal(file, New IniFile(Ini).GetString(Sec, "SQLCE_DBPath", ""))
+        Assert.Equal(file, New IniFile(IniPath).GetString(Section, "SQLCE_DBPath", ""))
         ' The new database has the whole schema.
         Assert.Equal(0, Query("SELECT IDX, Ref, ManualEntry FROM Transactions").Rows.Count)
         Assert.Equal(0, Query("SELECT AF4 FROM Items").Rows.Count)
-        Start() ' The shared INI goes back to the default database.
+        Fresh() ' The INI goes back to the default database.
     End Sub
 
     <Fact>
     Public Sub RepairUpdatesAnOlderDatabaseAndShrinkKeepsItsRows()
-        Start()
-        Dim file As String = IO.Path.Combine(Dir, "old.sdf")
+        Fresh()
+        Dim file As String = IO.Path.Combine(DataDir, "old.sdf")
         Using engine As New SqlCeEngine("Data Source=" & file)
             engine.CreateDatabase()
         End Using
@@ -124,7 +112,7 @@ Public Class OptionsTests
                 cmd.ExecuteNonQuery()
             Next
         End Using
-        Dim garbage As String = IO.Path.Combine(Dir, "garbage.sdf")
+        Dim garbage As String = IO.Path.Combine(DataDir, "garbage.sdf")
         IO.File.WriteAllText(garbage, New String("x"c, 4096))
         Run(Sub()
                 ' As btnRepair: repair, then the structure update; then btnShrink.
@@ -145,7 +133,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub DateLiteralsCompareByValue()
-        Start()
+        Fresh()
         Run(Sub() Trx("OP1", "ST1", #12/15/2026 2:30:05 PM#))
         Dim hits As DataRow = Query("SELECT " &
             "SUM(CASE WHEN DTS >= '2026-12-15  00:00:00 AM' AND DTS <= '2026-12-15  11:59:59 PM' THEN 1 ELSE 0 END), " &
@@ -158,7 +146,7 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub LoadComboListsTheColumnOfItsNameSortedDistinctAndNotEmpty()
-        Start()
+        Fresh()
         Dim lists As New List(Of String)
         Run(Sub()
                 Dim idx As String = ""

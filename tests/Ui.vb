@@ -88,20 +88,25 @@ Public Module Ui
         t.Start()
     End Sub
 
-    ''' <summary>The program's data folder, where the INI, licence and default database live.</summary>
+    ' My.Application.Info names the entry assembly (none under the runner), or else the assembly
+    ' that first asks for it on a thread: the program's own code. The tests name the same folder
+    ' without asking for it themselves.
+    Private ReadOnly Program As Reflection.Assembly = GetType(frmMain).Assembly
+
+    ''' <summary>The INI file of the program.</summary>
     Public Function IniPath() As String
-        Return IO.Path.Combine(DataDir, Global.DallaRex.My.MyProject.Application.Info.AssemblyName & ".INI")
+        Return IO.Path.Combine(DataDir, Program.GetName.Name & ".INI")
     End Function
 
     ''' <summary>The section of the program's parameters in the INI file.</summary>
     Public Function Section() As String
-        Return Global.DallaRex.My.MyProject.Application.Info.AssemblyName & " Parameters"
+        Return Program.GetName.Name & " Parameters"
     End Function
 
+    ''' <summary>The program's data folder, where the INI, licence and default database live.</summary>
     Public Function DataDir() As String
-        With Global.DallaRex.My.MyProject.Application.Info
-            Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), .CompanyName, .AssemblyName)
-        End With
+        Dim company As AssemblyCompanyAttribute = Program.GetCustomAttributes(GetType(AssemblyCompanyAttribute), False)(0)
+        Return IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), company.Company, Program.GetName.Name)
     End Function
 
     ''' <summary>Starts a test from a new INI file and an empty default database, as DEMO.</summary>
