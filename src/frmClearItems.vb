@@ -86,7 +86,7 @@ Public Class frmClearItems
         ' With every filter empty there is no WHERE clause and the whole Items table is cleared,
         ' hence the two confirmations.
         If criteria.Length > 0 Then
-            DeleteQuery &= " WHERE " & criteria
+            DeleteQuery &= " WHERE " & criteria.Replace("*", "%")
         Else
             If MsgBox("Setting no criteria will DELETE ALL ITEMS!", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "Confirm DELETE") = MsgBoxResult.No Then
                 Exit Sub

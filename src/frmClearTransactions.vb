@@ -190,7 +190,7 @@ Public Class frmClearTransactions
 
         SQL = "DELETE FROM Transactions "
         If Filter.Length > 0 Then
-            SQL &= " WHERE " & Filter
+            SQL &= " WHERE " & Filter.Replace("*", "%")
         Else
             ' With no filter the whole table is deleted. Answering No to either prompt leaves
             ' without deleting and keeps the dialog open.

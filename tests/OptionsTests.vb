@@ -32,11 +32,12 @@ Public Class OptionsTests
         FromMenu(Function(m) m.ClearSelectedItemsToolStripMenuItem1,
                  Sub(d)
                      Dim f As frmClearItems = d
+                     f.cbItem.Text = "A*"
                      f.cbAF1.Text = "RED"
                      f.btnOK.PerformClick()
                  End Sub)
-        Assert.Equal({"Clear Items Result: 2 records deleted."}, Messages)
-        Assert.Equal("A2", Codes("SELECT ItemCode FROM Items"))
+        Assert.Equal({"Clear Items Result: 1 record deleted."}, Messages)
+        Assert.Equal("A2,B1", Codes("SELECT ItemCode FROM Items ORDER BY ItemCode"))
     End Sub
 
     <Fact>
