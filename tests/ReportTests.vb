@@ -2,13 +2,8 @@
 Public Class ReportTests
 
     ' Two of each master record and three transactions: ITEM1 went from L1 to L2, ITEM2 sits in L1.
-    ' Put in on the UI thread after the main window has read the INI, in the database the program
-    ' then uses: under the test runner My.Application.Info, and so the data folder, is per thread.
     Private Sub Seed()
         config.AF1 = "Colour"
-        For Each table As String In {"Operators", "Locations", "Items", "Status", "Transactions"}
-            ClearTable(table)
-        Next
         Dim idx As String = ""
         AddOperator(idx, "OP1", "Anne")
         AddOperator(idx, "OP2", "Bob")
