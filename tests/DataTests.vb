@@ -91,24 +91,6 @@ Public Class DataTests
         Next
     End Sub
 
-    ' Mono's message box buttons carry no DialogResult, by which Ui picks the button for a queued
-    ' answer. This timer gives every button but the first one the result its text names, so that
-    ' No can be queued; the first button (Yes) is queued as None.
-    Private Function NameMessageBoxButtons() As Windows.Forms.Timer
-        Dim t As New Windows.Forms.Timer With {.Interval = 1}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   Dim field As Reflection.FieldInfo = f.GetType.GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                   If field Is Nothing Then Continue For
-                                   For Each b As Button In CType(field.GetValue(f), Button()).Skip(1).Where(Function(x) x IsNot Nothing)
-                                       b.DialogResult = [Enum].Parse(GetType(DialogResult), b.Text.Replace("&", ""), True)
-                                   Next
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     <Fact>
     Public Sub ClearAllEmptiesATableOnlyAfterTwoYeses()
         Fresh()
@@ -116,12 +98,11 @@ Public Class DataTests
         Run(Sub()
                 Dim main As New frmMain
                 main.Show()
-                Dim naming As Windows.Forms.Timer = NameMessageBoxButtons()
                 Dim tables() As String = {"Operators", "Locations", "Items", "Status", "Transactions"}
                 Dim items() As ToolStripMenuItem = {main.ClearAllOperatorsToolStripMenuItem, main.ClearAllLocationsToolStripMenuItem1,
                                                     main.ClearAllItemsToolStripMenuItem, main.ClearAllStatusToolStripMenuItem, main.ClearAllTRX_ToolStripMenuItem}
                 For t As Integer = 0 To 4
-                    For Each a As DialogResult In {DialogResult.No, DialogResult.None, DialogResult.No, DialogResult.None, DialogResult.None}
+                    For Each a As DialogResult In {DialogResult.No, DialogResult.Yes, DialogResult.No, DialogResult.Yes, DialogResult.Yes}
                         Answers.Enqueue(a)
                     Next
                     Messages.Clear()
@@ -136,7 +117,6 @@ Public Class DataTests
                     ' The other tables keep their rows.
                     If t < 4 Then Assert.NotEqual(0, Query("SELECT * FROM " & tables(t + 1)).Rows.Count)
                 Next
-                naming.Dispose()
                 main.Close()
             End Sub)
     End Sub

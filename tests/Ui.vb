@@ -67,8 +67,12 @@ Public Module Ui
             If text IsNot Nothing Then
                 Messages.Add(f.Text & ": " & CStr(text.GetValue(f)))
                 Dim buttons() As Button = f.GetType.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                Dim answer As DialogResult = If(Answers.Count > 0, Answers.Dequeue, buttons(0).DialogResult)
-                Later(Sub() buttons.First(Function(b) b.DialogResult = answer).PerformClick())
+                Dim button As Button = buttons(0)
+                If Answers.Count > 0 Then
+                    Dim answer As String = Answers.Dequeue.ToString
+                    button = buttons.First(Function(b) b IsNot Nothing AndAlso b.Text.Replace("&", "") = answer)
+                End If
+                Later(Sub() button.PerformClick())
             ElseIf Handlers.Count > 0 Then
                 Dim handler As Action(Of Form) = Handlers.Dequeue
                 Later(Sub() handler(f))
