@@ -287,9 +287,7 @@ Partial Class frmBarcodePrinting
         'tsbItems
         '
         Me.tsbItems.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
-        Me.tsbItems.Checked = True
         Me.tsbItems.CheckOnClick = True
-        Me.tsbItems.CheckState = System.Windows.Forms.CheckState.Checked
         Me.tsbItems.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tsbItems.Image = CType(resources.GetObject("tsbItems.Image"), System.Drawing.Image)
         Me.tsbItems.ImageTransparentColor = System.Drawing.Color.Magenta
