@@ -16,29 +16,14 @@ Public Class PrintTests
         End Try
     End Function
 
-    ' Opens Tools > Barcode Printing from the main window and hands the form to use. frmMain's
-    ' menu handler swallows exceptions, so a failure in use is kept and thrown afterwards.
+    ' Opens Tools > Barcode Printing from the main window and hands the form to use.
     Private Sub BarcodePrinting(ByVal use As Action(Of frmBarcodePrinting), ByVal ParamArray more() As Action(Of Form))
-        Dim failure As Exception = Nothing
-        Dim info As Object = Global.DallaRex.My.MyProject.Application.Info
         Run(Sub()
-                ' Under the runner there is no entry assembly: each thread's My.Application names
-                ' the data folder after the first assembly to ask, and on the UI thread that may be
-                ' DallaRex. This gives it the test thread's name (DallaRex.Tests), as Fresh uses.
-                GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Global.DallaRex.My.MyProject.Application, info)
                 Dim main As New frmMain
                 main.Show()
                 main.BarcodePrintingToolStripMenuItem.PerformClick()
                 main.Close()
-            End Sub, New Action(Of Form)() {Sub(f)
-                                                Try
-                                                    use(f)
-                                                Catch ex As Exception
-                                                    failure = ex
-                                                    f.Close()
-                                                End Try
-                                            End Sub}.Concat(more).ToArray)
-        If failure IsNot Nothing Then Throw New Exception(failure.ToString, failure)
+            End Sub, New Action(Of Form)() {Sub(f) use(f)}.Concat(more).ToArray)
     End Sub
 
     Private Function PickPrinter(ByVal name As String) As Action(Of Form)

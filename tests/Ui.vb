@@ -11,6 +11,7 @@ Public Module Ui
     Private UiThread As Thread
     Private Seen As New HashSet(Of Form)
     Private Handlers As New Queue(Of Action(Of Form))
+    Private Failure As Exception
 
     ''' <summary>Message boxes seen during the last Run, as "caption: text".</summary>
     Public Messages As New List(Of String)
@@ -35,7 +36,7 @@ Public Module Ui
         Ui.Handlers = New Queue(Of Action(Of Form))(handlers)
         Messages.Clear()
         Seen.Clear()
-        Dim failure As Exception = Nothing
+        Failure = Nothing
         Dim done As New ManualResetEvent(False)
         Work.Add(Sub()
                      Dim t As New Windows.Forms.Timer With {.Interval = 50}
@@ -44,7 +45,7 @@ Public Module Ui
                      Try
                          body()
                      Catch ex As Exception
-                         failure = ex
+                         If Failure Is Nothing Then Failure = ex
                      Finally
                          t.Stop()
                          t.Dispose()
@@ -56,7 +57,7 @@ Public Module Ui
                  End Sub)
         done.WaitOne()
         Answers.Clear()
-        If failure IsNot Nothing Then Throw New Exception(failure.ToString, failure)
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
@@ -75,7 +76,15 @@ Public Module Ui
                 Later(Sub() button.PerformClick())
             ElseIf Handlers.Count > 0 Then
                 Dim handler As Action(Of Form) = Handlers.Dequeue
-                Later(Sub() handler(f))
+                Later(Sub()
+                          Try
+                              handler(f)
+                          Catch ex As Exception
+                              ' Kept for Run: the program may swallow what its dialogs throw.
+                              If Failure Is Nothing Then Failure = ex
+                              f.Close()
+                          End Try
+                      End Sub)
             Else
                 Later(Sub() f.DialogResult = DialogResult.Cancel)
             End If
