@@ -71,7 +71,7 @@ Public Module DBStuff
     End Function
 
     ' A command on cn whose values travel as @P0, @P1, ...
-    Private Function NewCommand(ByVal cn As DbConnection, ByVal sql As String, ByVal values() As Object) As DbCommand
+    Private Function NewCommand(ByVal cn As DbConnection, ByVal sql As String, ByVal ParamArray values() As Object) As DbCommand
         Dim cmd As DbCommand = cn.CreateCommand
         cmd.CommandText = sql
         If TypeOf cn Is SqlConnection Then cmd.CommandTimeout = config.DBE_Execution_Timeout
@@ -142,7 +142,7 @@ Public Module DBStuff
         combo.Items.Clear()
         Try
             If OpenDB() Then
-                Using cmd As DbCommand = NewCommand(Connection, "SELECT DISTINCT " & column & " FROM " & table & " WHERE " & column & " <> '' ORDER BY " & column, New Object() {})
+                Using cmd As DbCommand = NewCommand(Connection, "SELECT DISTINCT " & column & " FROM " & table & " WHERE " & column & " <> '' ORDER BY " & column)
                     Using rd As DbDataReader = cmd.ExecuteReader
                         While rd.Read
                             combo.Items.Add(rd.GetValue(0).ToString)
@@ -219,19 +219,19 @@ Public Module DBStuff
             Dim table As String = Schema(t, 0)
             Dim existing As New List(Of String)
             Try
-                Using rd As DbDataReader = NewCommand(cn, "SELECT * FROM " & table & " WHERE 1 = 0", New Object() {}).ExecuteReader
+                Using rd As DbDataReader = NewCommand(cn, "SELECT * FROM " & table & " WHERE 1 = 0").ExecuteReader
                     For i As Integer = 0 To rd.FieldCount - 1
                         existing.Add(rd.GetName(i).ToUpper)
                     Next
                 End Using
             Catch ex As DbException
-                NewCommand(cn, "CREATE TABLE " & table & " (" & Schema(t, 2) & ")", New Object() {}).ExecuteNonQuery()
-                If Schema(t, 1) <> "" Then NewCommand(cn, "CREATE UNIQUE INDEX UQ_" & table & "_" & Schema(t, 1) & " ON " & table & " (" & Schema(t, 1) & ")", New Object() {}).ExecuteNonQuery()
+                NewCommand(cn, "CREATE TABLE " & table & " (" & Schema(t, 2) & ")").ExecuteNonQuery()
+                If Schema(t, 1) <> "" Then NewCommand(cn, "CREATE UNIQUE INDEX UQ_" & table & "_" & Schema(t, 1) & " ON " & table & " (" & Schema(t, 1) & ")").ExecuteNonQuery()
                 Continue For
             End Try
             For Each column As String In Schema(t, 2).Split(","c)
                 If Not existing.Contains(column.Split(" "c)(0).ToUpper) Then
-                    NewCommand(cn, "ALTER TABLE " & table & " ADD " & column, New Object() {}).ExecuteNonQuery()
+                    NewCommand(cn, "ALTER TABLE " & table & " ADD " & column).ExecuteNonQuery()
                 End If
             Next
         Next

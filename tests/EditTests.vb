@@ -18,15 +18,13 @@ Public Class EditTests
     End Sub
 
     ' Opens the main window and clicks the given menu items in turn.
-    Private Shared Sub FromMain(ByVal menus As IEnumerable(Of Func(Of frmMain, ToolStripMenuItem)), ByVal handlers As List(Of Action(Of Form)))
-        Run(Sub()
-                Dim main As New frmMain
-                main.Show()
-                config.AF1 = "Colour"
-                For Each m In menus
-                    m(main).PerformClick()
-                Next
-            End Sub, handlers.ToArray)
+    Private Shared Sub FromMenus(ByVal menus As IEnumerable(Of Func(Of frmMain, ToolStripMenuItem)), ByVal handlers As List(Of Action(Of Form)))
+        FromMain(Sub(main)
+                     config.AF1 = "Colour"
+                     For Each m In menus
+                         m(main).PerformClick()
+                     Next
+                 End Sub, handlers.ToArray)
     End Sub
 
     ' An add/edit dialog handler that types the code (and a description) and clicks OK.
@@ -80,7 +78,7 @@ Public Class EditTests
                              Typed(k.Box, "K2", "Second")(d)
                          End Sub)
         Next
-        FromMain(Kinds.Select(Function(k) k.Menu), handlers)
+        FromMenus(Kinds.Select(Function(k) k.Menu), handlers)
         Assert.Equal(8, Messages.Count)
         Assert.All(Messages, Sub(m) Assert.Contains("1 row has been selected", m))
         For Each k In Kinds
@@ -111,7 +109,7 @@ Public Class EditTests
             handlers.Add(Typed(k.Box, "D1"))
             handlers.Add(Typed(k.Box, "D1"))
         Next
-        FromMain(Kinds.Select(Function(k) k.Menu), handlers)
+        FromMenus(Kinds.Select(Function(k) k.Menu), handlers)
         Assert.Equal(8, Messages.Count)
         Assert.All(Messages, Sub(m) Assert.StartsWith("Duplicate entry: This code is already in the database!", m))
         For Each k In Kinds
@@ -123,7 +121,7 @@ Public Class EditTests
     Public Sub AddsEditsAndDeletesATransaction()
         Fresh()
         Dim stamp As Date = #3/5/2024 1:45:10 PM#
-        FromMain({Function(m As frmMain) m.TransactionsToolStripMenuItem}, New List(Of Action(Of Form)) From {
+        FromMenus({Function(m As frmMain) m.TransactionsToolStripMenuItem}, New List(Of Action(Of Form)) From {
             Sub(f)
                 Dim grid As DataGridView = Ctl(f, "dgGrid")
                 Click(f, "btnAddNew")
@@ -174,7 +172,7 @@ Public Class EditTests
         Assert.True(AddTransaction(idx, "", "OP9", "", "", "", "IT9", "", Date.MinValue))
         Assert.Equal(DBNull.Value, Query("SELECT DTS FROM Transactions WHERE IDX = '" & idx & "'").Rows(0)(0))
         Dim stamp As Date = #7/1/2023 8:00:05 AM#
-        FromMain({Function(m As frmMain) m.TransactionsToolStripMenuItem}, New List(Of Action(Of Form)) From {
+        FromMenus({Function(m As frmMain) m.TransactionsToolStripMenuItem}, New List(Of Action(Of Form)) From {
             Sub(f)
                 Dim grid As DataGridView = Ctl(f, "dgGrid")
                 Click(f, "btnAddNew")

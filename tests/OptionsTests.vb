@@ -11,16 +11,6 @@ Public Class OptionsTests
         Return String.Join(",", Query(sql).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Function
 
-    ' Shows the main window and clicks the menu item; the dialog it opens goes to handler.
-    Private Shared Sub FromMenu(ByVal item As Func(Of frmMain, ToolStripMenuItem), ByVal handler As Action(Of Form))
-        Run(Sub()
-                Dim main As New frmMain
-                main.Show()
-                item(main).PerformClick()
-                main.Close()
-            End Sub, handler)
-    End Sub
-
     <Fact>
     Public Sub ClearSelectedItemsDeletesTheMatchingItems()
         Fresh()
@@ -29,7 +19,7 @@ Public Class OptionsTests
                 Assert.True(AddItem("", "A2", "", "BLUE", "", "", ""))
                 Assert.True(AddItem("", "B1", "", "RED", "", "", ""))
             End Sub)
-        FromMenu(Function(m) m.ClearSelectedItemsToolStripMenuItem1,
+        FromMain(Sub(m) m.ClearSelectedItemsToolStripMenuItem1.PerformClick(),
                  Sub(d)
                      Dim f As frmClearItems = d
                      f.cbItem.Text = "A*"
@@ -51,7 +41,7 @@ Public Class OptionsTests
                 Trx("OP1", "ST1", #12/15/2026 1:59:59 PM#, "before-start")
                 Trx("OP1", "ST1", #12/15/2026 2:15:00 AM#, "morning")
             End Sub)
-        FromMenu(Function(m) m.ClearSelectedTRX_ToolStripMenuItem,
+        FromMain(Sub(m) m.ClearSelectedTRX_ToolStripMenuItem.PerformClick(),
                  Sub(d)
                      Dim f As frmClearTransactions = d
                      f.cbOpID.Text = "OP1"
@@ -79,7 +69,7 @@ Public Class OptionsTests
             End Sub)
         Assert.Equal({"Create database error: Database already exists at specified location!"}, Messages)
         Dim missing As String = IO.Path.Combine(DataDir, "missing.sdf")
-        FromMenu(Function(m) m.OptionsToolStripMenuItem,
+        FromMain(Sub(m) m.OptionsToolStripMenuItem.PerformClick(),
                  Sub(d)
                      Dim f As frmOptions = d
                      Assert.Equal({"SQL Server Compact Edition"}, f.cbServerType.Items.Cast(Of String))

@@ -18,12 +18,7 @@ Public Class PrintTests
 
     ' Opens Tools > Barcode Printing from the main window and hands the form to use.
     Private Sub BarcodePrinting(ByVal use As Action(Of frmBarcodePrinting), ByVal ParamArray more() As Action(Of Form))
-        Run(Sub()
-                Dim main As New frmMain
-                main.Show()
-                main.BarcodePrintingToolStripMenuItem.PerformClick()
-                main.Close()
-            End Sub, New Action(Of Form)() {Sub(f) use(f)}.Concat(more).ToArray)
+        FromMain(Sub(main) main.BarcodePrintingToolStripMenuItem.PerformClick(), New Action(Of Form)() {Sub(f) use(f)}.Concat(more).ToArray)
     End Sub
 
     Private Function PickPrinter(ByVal name As String) As Action(Of Form)

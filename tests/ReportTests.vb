@@ -43,13 +43,10 @@ Public Class ReportTests
                              viewer.Close()
                          End Sub)
         Next
-        Run(Sub()
-                Dim main As New frmMain
-                main.Show()
-                Seed()
-                main.btnReports.PerformClick()
-                main.Close()
-            End Sub, handlers.ToArray)
+        FromMain(Sub(main)
+                     Seed()
+                     main.btnReports.PerformClick()
+                 End Sub, handlers.ToArray)
         Return shown
     End Function
 

@@ -37,12 +37,7 @@ Public Class TransferTests
         Fresh()
         WithCollector(Scans,
             Sub(file)
-                Run(Sub()
-                        Dim main As New frmMain
-                        main.Show()
-                        main.btnTransferData.PerformClick()
-                        main.Close()
-                    End Sub,
+                FromMain(Sub(main) main.btnTransferData.PerformClick(),
                     Sub(dt)
                         Dim f As frmDataTransfer_VALVONIA = dt
                         f.btnStart.PerformClick()

@@ -60,6 +60,19 @@ Public Module Ui
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
+    ''' <summary>
+    ''' Shows the main window, does click on it (a menu item or button) and closes it; the dialogs
+    ''' that opens go to handlers, as in Run.
+    ''' </summary>
+    Public Sub FromMain(ByVal click As Action(Of frmMain), ByVal ParamArray handlers() As Action(Of Form))
+        Run(Sub()
+                Dim main As New frmMain
+                main.Show()
+                click(main)
+                main.Close()
+            End Sub, handlers)
+    End Sub
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not f.Visible OrElse Not f.Modal OrElse Seen.Contains(f) Then Continue For
