@@ -2,10 +2,14 @@
 ' SQLite through Mono.Data.Sqlite. The database file named by "Data Source=" is an SQLite file;
 ' other connection string parts are ignored. A datetime column holds the text form that
 ' Mono.Data.Sqlite writes for Date parameters (DateFormat below), and quoted date-time literals
-' in the SQL text are rewritten to that form, so both compare by value.
+' in the SQL text are rewritten to that form, so both compare by value. As in SQL Server Compact,
+' text compares without regard to case: each nvarchar column of a CREATE TABLE or ALTER TABLE
+' statement is handed to SQLite with COLLATE NOCASE, so unique indexes, =, GROUP BY, DISTINCT
+' and ORDER BY on it ignore case.
 Imports System.Data
 Imports System.Data.Common
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 Namespace System.Data.SqlServerCe
@@ -112,6 +116,9 @@ Namespace System.Data.SqlServerCe
             "yyyy-M-d h:mm tt", "yyyy-M-d h:mm:ss tt", _
             "d/M/yyyy", "d/M/yyyy H:mm", "d/M/yyyy H:mm:ss", "d/M/yyyy h:mm tt", "d/M/yyyy h:mm:ss tt"}
 
+        Private Shared ReadOnly Definition As New Regex("^\s*(CREATE|ALTER)\s+TABLE\b", RegexOptions.IgnoreCase)
+        Private Shared ReadOnly TextColumn As New Regex("\bnvarchar\b(\s*\(\s*\d+\s*\))?", RegexOptions.IgnoreCase)
+
         Private cmd As New SqliteCommand
 
         Public Sub New()
@@ -181,7 +188,9 @@ Namespace System.Data.SqlServerCe
 
         Private Sub Ready()
             cmd.Connection = If(Connection Is Nothing, Nothing, Connection.Sqlite)
-            cmd.CommandText = FixDates(CommandText)
+            Dim sql As String = FixDates(CommandText)
+            If sql IsNot Nothing AndAlso Definition.IsMatch(sql) Then sql = TextColumn.Replace(sql, "$0 COLLATE NOCASE")
+            cmd.CommandText = sql
         End Sub
 
         Public Overrides Function ExecuteNonQuery() As Integer

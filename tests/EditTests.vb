@@ -94,7 +94,7 @@ Public Class EditTests
             Dim k = kind
             handlers.Add(Sub(f)
                              Dim grid As DataGridView = Ctl(f, "dgGrid")
-                             For i As Integer = 1 To 3
+                             For i As Integer = 1 To 4
                                  Click(f, "btnAddNew")
                              Next
                              Assert.Equal("D1,D2", Codes(grid, k.Column))
@@ -107,10 +107,11 @@ Public Class EditTests
             handlers.Add(Typed(k.Box, "D1"))
             handlers.Add(Typed(k.Box, "D2"))
             handlers.Add(Typed(k.Box, "D1"))
-            handlers.Add(Typed(k.Box, "D1"))
+            handlers.Add(Typed(k.Box, "d1"))
+            handlers.Add(Typed(k.Box, "d1"))
         Next
         FromMenus(Kinds.Select(Function(k) k.Menu), handlers)
-        Assert.Equal(8, Messages.Count)
+        Assert.Equal(12, Messages.Count)
         Assert.All(Messages, Sub(m) Assert.StartsWith("Duplicate entry: This code is already in the database!", m))
         For Each k In Kinds
             Assert.Equal(2, Query("SELECT * FROM " & k.Table).Rows.Count)

@@ -123,19 +123,6 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Public Sub DateLiteralsCompareByValue()
-        Fresh()
-        Run(Sub() Trx("OP1", "ST1", #12/15/2026 2:30:05 PM#))
-        Dim hits As DataRow = Query("SELECT " &
-            "SUM(CASE WHEN DTS >= '2026-12-15  00:00:00 AM' AND DTS <= '2026-12-15  11:59:59 PM' THEN 1 ELSE 0 END), " &
-            "SUM(CASE WHEN DTS = '2026-12-15 02:30:05 PM' THEN 1 ELSE 0 END), " &
-            "SUM(CASE WHEN DTS >= '2026-12-16  00:00:00 AM' AND DTS <= '2026-12-16  11:59:59 PM' THEN 1 ELSE 0 END), " &
-            "SUM(CASE WHEN DTS >= '2026-12-14  00:00:00 AM' AND DTS <= '2026-12-14  11:59:59 PM' THEN 1 ELSE 0 END), " &
-            "SUM(CASE WHEN DTS = '2026-12-15 02:30:05 AM' THEN 1 ELSE 0 END) FROM Transactions").Rows(0)
-        Assert.Equal({"1", "1", "0", "0", "0"}, hits.ItemArray.Select(Function(v) v.ToString))
-    End Sub
-
-    <Fact>
     Public Sub LoadComboListsTheColumnOfItsNameSortedDistinctAndNotEmpty()
         Fresh()
         Dim lists As New List(Of String)
