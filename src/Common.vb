@@ -626,6 +626,7 @@ err_desc:
 
     'Return TRUE if path is a directory. Return FALSE if path is a file.
     Public Function IsDirectory(ByVal path As String) As Boolean
+        If System.IO.Directory.Exists(path) Then Return True
         Dim fi As New System.IO.FileInfo(path)
         If fi.Exists = True Then
             'we know that it is a path to a file

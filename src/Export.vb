@@ -7,6 +7,7 @@ Module Export
         Dim result As Boolean
         Dim line_count As Integer = 0
         Dim cmd As OleDb.OleDbCommand
+        Dim fprogress As frmProgress
 
         Dim ds As New DataSet
 
@@ -103,7 +104,7 @@ Module Export
                 cmd = New OleDb.OleDbCommand(ss, xls_cn)
                 cmd.ExecuteNonQuery()
 
-                Dim fprogress As New frmProgress
+                fprogress = New frmProgress
                 ' The bar is incremented once per exported row, so the maximum is the row count.
                 fprogress.pb1.Maximum = ds.Tables("Export").Rows.Count
                 fprogress.pb1.Value = 0
@@ -113,8 +114,8 @@ Module Export
                 For Each row As DataRow In ds.Tables("Export").Rows
                     If ProcessingAbort = True Then
                         ' Returns False with the rows inserted so far left in the workbook. The
-                        ' close and dispose steps below are skipped.
-                        Return result
+                        ' progress form and the connections are closed after the Try.
+                        Exit Try
                     End If
 
                     ss = "INSERT INTO " & table_name & " " & _
@@ -201,7 +202,7 @@ Module Export
                     xlsws = package.Workbook.Worksheets.Add("Transactions")
                     ' Row 1 holds the headings, so data starts at row 2.
                     xlsrows = 2
-                    Dim fprogress As New frmProgress
+                    fprogress = New frmProgress
                     fprogress.pb1.Maximum = ds.Tables("Export").Rows.Count
                     fprogress.pb1.Value = 0
                     fprogress.lblMessage.Text = "Exporting..."
@@ -229,7 +230,7 @@ Module Export
                         If ProcessingAbort = True Then
                             ' Returns False before Save, so no workbook is written for an aborted
                             ' export.
-                            Return result
+                            Exit Try
                         End If
 
                         ' Letters A..Q are the same columns as heading indexes 1..17.
@@ -284,7 +285,7 @@ Module Export
             ElseIf ext = ".txt" OrElse ext = ".csv" Then
                 Dim txt As String = "Reference,OperatorCode,OperatorDescription,SerialNo,LocationCode,LocationDescription,ItemCode,ItemDescription," & IIf(config.AF1.Trim <> "", config.AF1.Trim, "AF1") & "," & IIf(config.AF2.Trim <> "", config.AF2.Trim, "AF2") & "," & IIf(config.AF3.Trim <> "", config.AF3.Trim, "AF3") & "," & IIf(config.AF4.Trim <> "", config.AF4.Trim, "AF4") & "," & "StatusCode,StatusDescription,ScanDTS,ManualEntry,ManualEdit" & vbNewLine
 
-                Dim fprogress As New frmProgress
+                fprogress = New frmProgress
                 fprogress.pb1.Maximum = ds.Tables("Export").Rows.Count
                 fprogress.pb1.Value = 0
                 fprogress.lblMessage.Text = "Exporting..."
@@ -297,16 +298,16 @@ Module Export
                     If ProcessingAbort = True Then
                         ' Returns False before WriteAllText, so no file is written for an aborted
                         ' export.
-                        Return result
+                        Exit Try
                     End If
 
                     ' The text export uses a fixed date layout. The Excel branches use
                     ' DTS.ToString, which follows the current culture.
-                    ts = row("Ref").ToString & "," & row("OperatorCode").ToString & "," & row("O_DESC").ToString & "," & row("SerialNo").ToString & "," & _
-                            row("LocationCode").ToString & "," & row("L_DESC").ToString & "," & row("ItemCode").ToString & "," & _
-                            row("I_DESC").ToString & "," & row("AF1").ToString & "," & row("AF2").ToString & "," & _
-                            row("AF3").ToString & "," & row("AF4").ToString & "," & row("StatusCode").ToString & "," & _
-                            row("S_DESC").ToString & "," & Format(row("DTS"), "dd/MM/yyyy HH:mm:ss") & "," & row("ManualEntry").ToString & "," & row("ManualEdit").ToString & ""
+                    ts = CsvField(row("Ref")) & "," & CsvField(row("OperatorCode")) & "," & CsvField(row("O_DESC")) & "," & CsvField(row("SerialNo")) & "," & _
+                            CsvField(row("LocationCode")) & "," & CsvField(row("L_DESC")) & "," & CsvField(row("ItemCode")) & "," & _
+                            CsvField(row("I_DESC")) & "," & CsvField(row("AF1")) & "," & CsvField(row("AF2")) & "," & _
+                            CsvField(row("AF3")) & "," & CsvField(row("AF4")) & "," & CsvField(row("StatusCode")) & "," & _
+                            CsvField(row("S_DESC")) & "," & Format(row("DTS"), "dd/MM/yyyy HH:mm:ss") & "," & row("ManualEntry").ToString & "," & row("ManualEdit").ToString & ""
                     ' The whole file is built in memory and written once after the loop. Passing
                     ' False to WriteAllText overwrites any existing file.
                     txt += ts & vbNewLine
@@ -334,12 +335,22 @@ Module Export
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Export error!")
         End Try
 
-        ' Only an exception or an unmatched extension reaches this point. Every successful branch
-        ' returns earlier.
+        ' Only an exception, an abort or an unmatched extension reaches this point. Every successful
+        ' branch returns earlier. The progress form and the spreadsheet connection are closed here.
+        If fprogress IsNot Nothing Then fprogress.Dispose()
+        If cmd IsNot Nothing Then cmd.Connection.Close() : cmd.Dispose()
         CloseDB()
         Hourglass(False)
 
         Return result
+    End Function
+
+    ' A text field holding a comma, a quote or a line break is quoted, its quotes doubled, so the
+    ' columns of the row stay in place.
+    Private Function CsvField(ByVal value As Object) As String
+        Dim text As String = value.ToString
+        If text.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return text
+        Return """" & text.Replace("""", """""") & """"
     End Function
 
 End Module

@@ -23,18 +23,18 @@ Module Import
             Return False
         End If
 
-        'CLEAR TABLE
-        If ClearTable("Operators") = False Then
-            Return False
-        End If
-
-
         Try
             'EXTRACT LINES
             ImportText = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
             ' Stripping CR first makes CRLF and LF files split the same way. A trailing line break
             ' leaves a last empty element, which the loop leaves out of the count.
             ImportLines = Split(ImportText.Replace(vbCr, ""), vbLf)
+
+            'CLEAR TABLE
+            ' Only once the file has been read, so a file that cannot be read leaves the rows.
+            If ClearTable("Operators") = False Then
+                Return False
+            End If
 
             'CHECK DATA
             If ImportLines.Length = 0 Then
@@ -106,19 +106,19 @@ Module Import
                                 Try
                                     Select Case config.ServerType
                                         Case ServerTypes.SQLCE
-                                            Dim cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
-                                            For idx As Integer = 0 To SubLines.Length - 1
-                                                cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                            Next
-                                            cmd_SQLCE.ExecuteNonQuery()
-                                            cmd_SQLCE.Dispose()
+                                            Using cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
+                                                For idx As Integer = 0 To SubLines.Length - 1
+                                                    cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                                Next
+                                                cmd_SQLCE.ExecuteNonQuery()
+                                            End Using
                                         Case ServerTypes.DBENGINE
-                                            Dim cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
-                                            For idx As Integer = 0 To SubLines.Length - 1
-                                                cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                            Next
-                                            cmd_SQL.ExecuteNonQuery()
-                                            cmd_SQL.Dispose()
+                                            Using cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
+                                                For idx As Integer = 0 To SubLines.Length - 1
+                                                    cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                                Next
+                                                cmd_SQL.ExecuteNonQuery()
+                                            End Using
                                     End Select
                                     RecsChanged += 1
                                 Catch ex1 As SqlServerCe.SqlCeException
@@ -137,7 +137,7 @@ Module Import
                                     End If
                                 Catch ex2 As SqlClient.SqlException
                                     If ex2.Errors.Count > 0 Then
-                                        If ex2.Errors(0).Number = 25016 Then
+                                        If ex2.Errors(0).Number = 2601 Then
                                             ProgCtrl.Close()
                                             MsgBox("You have got a duplicate entry in your import file at line " & LineCount.ToString & vbNewLine & vbNewLine & ex2.Message, MsgBoxStyle.Critical, "Import INSERT error!")
                                             Exit For
@@ -190,8 +190,8 @@ Module Import
             Return True
 
         Catch ex As Exception
-            ' This catches failures outside the insert handler, such as reading the file. The
-            ' table has already been cleared by then.
+            ' This catches failures outside the insert handler, such as reading the file, which
+            ' comes before the table is cleared.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "Import error!")
             Return False
         End Try
@@ -218,18 +218,18 @@ Module Import
             Return False
         End If
 
-        'CLEAR TABLE
-        If ClearTable("Locations") = False Then
-            Return False
-        End If
-
-
         Try
             'EXTRACT LINES
             ImportText = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
             ' Stripping CR lets CRLF and LF files split alike. A trailing break leaves an empty
             ' last element that is not counted.
             ImportLines = Split(ImportText.Replace(vbCr, ""), vbLf)
+
+            'CLEAR TABLE
+            ' Only once the file has been read, so a file that cannot be read leaves the rows.
+            If ClearTable("Locations") = False Then
+                Return False
+            End If
 
             'CHECK DATA
             If ImportLines.Length = 0 Then
@@ -288,19 +288,19 @@ Module Import
                             Try
                                 Select Case config.ServerType
                                     Case ServerTypes.SQLCE
-                                        Dim cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQLCE.ExecuteNonQuery()
-                                        cmd_SQLCE.Dispose()
+                                        Using cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQLCE.ExecuteNonQuery()
+                                        End Using
                                     Case ServerTypes.DBENGINE
-                                        Dim cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQL.ExecuteNonQuery()
-                                        cmd_SQL.Dispose()
+                                        Using cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQL.ExecuteNonQuery()
+                                        End Using
                                 End Select
                                 RecsChanged += 1
                             Catch ex1 As SqlServerCe.SqlCeException
@@ -319,7 +319,7 @@ Module Import
                                 End If
                             Catch ex2 As SqlClient.SqlException
                                 If ex2.Errors.Count > 0 Then
-                                    If ex2.Errors(0).Number = 25016 Then
+                                    If ex2.Errors(0).Number = 2601 Then
                                         ProgCtrl.Close()
                                         MsgBox("You have got a duplicate entry in your import file at line " & LineCount.ToString & vbNewLine & vbNewLine & ex2.Message, MsgBoxStyle.Critical, "Import INSERT error!")
                                         Exit For
@@ -390,16 +390,16 @@ Module Import
             Return False
         End If
 
-        'CLEAR TABLE
-        If ClearTable("Items") = False Then
-            Return False
-        End If
-
-
         Try
             'EXTRACT LINES
             ImportText = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
             ImportLines = Split(ImportText.Replace(vbCr, ""), vbLf)
+
+            'CLEAR TABLE
+            ' Only once the file has been read, so a file that cannot be read leaves the rows.
+            If ClearTable("Items") = False Then
+                Return False
+            End If
 
             'CHECK DATA
             If ImportLines.Length = 0 Then
@@ -465,19 +465,19 @@ Module Import
                             Try
                                 Select Case config.ServerType
                                     Case ServerTypes.SQLCE
-                                        Dim cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQLCE.ExecuteNonQuery()
-                                        cmd_SQLCE.Dispose()
+                                        Using cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQLCE.ExecuteNonQuery()
+                                        End Using
                                     Case ServerTypes.DBENGINE
-                                        Dim cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQL.ExecuteNonQuery()
-                                        cmd_SQL.Dispose()
+                                        Using cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQL.ExecuteNonQuery()
+                                        End Using
                                 End Select
                                 RecsChanged += 1
                             Catch ex1 As SqlServerCe.SqlCeException
@@ -496,7 +496,7 @@ Module Import
                                 End If
                             Catch ex2 As SqlClient.SqlException
                                 If ex2.Errors.Count > 0 Then
-                                    If ex2.Errors(0).Number = 25016 Then
+                                    If ex2.Errors(0).Number = 2601 Then
                                         ProgCtrl.Close()
                                         MsgBox("You have got a duplicate entry in your import file at line " & LineCount.ToString & vbNewLine & vbNewLine & ex2.Message, MsgBoxStyle.Critical, "Import INSERT error!")
                                         Exit For
@@ -567,16 +567,16 @@ Module Import
             Return False
         End If
 
-        'CLEAR TABLE
-        If ClearTable("Status") = False Then
-            Return False
-        End If
-
-
         Try
             'EXTRACT LINES
             ImportText = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Default)
             ImportLines = Split(ImportText.Replace(vbCr, ""), vbLf)
+
+            'CLEAR TABLE
+            ' Only once the file has been read, so a file that cannot be read leaves the rows.
+            If ClearTable("Status") = False Then
+                Return False
+            End If
 
             'CHECK DATA
             If ImportLines.Length = 0 Then
@@ -633,19 +633,19 @@ Module Import
                             Try
                                 Select Case config.ServerType
                                     Case ServerTypes.SQLCE
-                                        Dim cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQLCE.ExecuteNonQuery()
-                                        cmd_SQLCE.Dispose()
+                                        Using cmd_SQLCE As New SqlServerCe.SqlCeCommand(SQL, cn_SQLCE)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQLCE.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQLCE.ExecuteNonQuery()
+                                        End Using
                                     Case ServerTypes.DBENGINE
-                                        Dim cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
-                                        For idx As Integer = 0 To SubLines.Length - 1
-                                            cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
-                                        Next
-                                        cmd_SQL.ExecuteNonQuery()
-                                        cmd_SQL.Dispose()
+                                        Using cmd_SQL As New SqlClient.SqlCommand(SQL, cn_SQL)
+                                            For idx As Integer = 0 To SubLines.Length - 1
+                                                cmd_SQL.Parameters.AddWithValue("@P" & idx.ToString, SubLines(idx))
+                                            Next
+                                            cmd_SQL.ExecuteNonQuery()
+                                        End Using
                                 End Select
                                 RecsChanged += 1
                             Catch ex1 As SqlServerCe.SqlCeException
@@ -664,7 +664,7 @@ Module Import
                                 End If
                             Catch ex2 As SqlClient.SqlException
                                 If ex2.Errors.Count > 0 Then
-                                    If ex2.Errors(0).Number = 25016 Then
+                                    If ex2.Errors(0).Number = 2601 Then
                                         ProgCtrl.Close()
                                         MsgBox("You have got a duplicate entry in your import file at line " & LineCount.ToString & vbNewLine & vbNewLine & ex2.Message, MsgBoxStyle.Critical, "Import INSERT error!")
                                         Exit For

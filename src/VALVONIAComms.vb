@@ -208,6 +208,7 @@ Module VALVONIAComms
                                 DL.OperatorCode = ""
                                 DL.LocationCode = ""
                                 DL.ItemCode = ""
+                                DL.LastItemCode = ""
                                 DL.StatusCode = ""
                                 DL.DTS = Nothing
                                 ' Records are handled in device order. An item is held in DL and
@@ -310,8 +311,13 @@ Module VALVONIAComms
                                 Next idx
                                 ' The last item has no later scan to flush it.
                                 If DL.ItemCode.Length Then
-                                    DBStuff.StoreTRX(DL)
-                                    Store2string(DL, filebuf)
+                                    If Not DBStuff.StoreTRX(DL) Then
+                                        DoVALVONIAComms = False : Exit Function
+                                    Else
+                                        If Not Store2string(DL, filebuf) Then
+                                            DoVALVONIAComms = False : Exit Function
+                                        End If
+                                    End If
                                 End If
                                 ' An abort during the loop keeps the rows already stored but skips
                                 ' the history file and the clear.

@@ -607,10 +607,10 @@ Public Class frmBarcodePrinting
 
             ' AF1 to AF4 are aliased with the configured names, falling back to generic names when
             ' blank, so the grid headers match the field lists.
-            SQL = "SELECT ItemCode AS [Item Code], Description, AF1 AS [" + IIf(Common.config.AF1.Trim <> "", Common.config.AF1, "Additional Field 1") + "], " + _
-                        "AF2 AS [" + IIf(Common.config.AF2.Trim <> "", Common.config.AF2, "Additional Field 2") + "], " + _
-                        "AF3 AS [" + IIf(Common.config.AF3.Trim <> "", Common.config.AF3, "Additional Field 3") + "], " + _
-                        "AF4 AS [" + IIf(Common.config.AF4.Trim <> "", Common.config.AF4, "Additional Field 4") + "] " + _
+            SQL = "SELECT ItemCode AS [Item Code], Description, AF1 AS [" + IIf(Common.config.AF1.Trim <> "", Common.config.AF1.Trim, "Additional Field 1") + "], " + _
+                        "AF2 AS [" + IIf(Common.config.AF2.Trim <> "", Common.config.AF2.Trim, "Additional Field 2") + "], " + _
+                        "AF3 AS [" + IIf(Common.config.AF3.Trim <> "", Common.config.AF3.Trim, "Additional Field 3") + "], " + _
+                        "AF4 AS [" + IIf(Common.config.AF4.Trim <> "", Common.config.AF4.Trim, "Additional Field 4") + "] " + _
                 "FROM Items "
 
             If Not SearchText.Contains("*") Then

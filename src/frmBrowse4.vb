@@ -109,6 +109,8 @@ Public Class frmBrowse4
             csb.DataSource = Servername
             csb.UserID = Username
             csb.Password = Password
+            ' As in the program's own connection, no username means Windows authentication.
+            If Username = "" Then csb.IntegratedSecurity = True
             cn = New SqlClient.SqlConnection(csb.ConnectionString)
             cn.Open()
             ' sp_databases returns the DATABASE_NAME column that is sorted and read below.
@@ -123,7 +125,7 @@ Public Class frmBrowse4
 
             Me.tv.ImageList = Me.ImageList1
 
-            tv.Nodes.Add("", Servername, 0, 0)
+            tv.Nodes.Add("", Servername, 1, 1)
             dt.DefaultView.Sort = "DATABASE_NAME ASC"
 
             tn = tv.Nodes(0)
@@ -139,6 +141,7 @@ Public Class frmBrowse4
         Catch ex As Exception
             MsgBox("Error whilst searching for databases." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
         Finally
+            If cn IsNot Nothing Then cn.Dispose()
             Hourglass(False)
             tv.Enabled = True
         End Try

@@ -21,6 +21,7 @@ Public Class frmClearItems
         mask = True
         If Not OpenDB() Then
             Me.Close()
+            Exit Sub
         End If
         Me.Text = "Clear Items..."
         ' A blank configured field name falls back to the default label.

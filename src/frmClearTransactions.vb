@@ -31,6 +31,7 @@ Public Class frmClearTransactions
         mask = True
         If OpenDB() = False Then
             Close()
+            Exit Sub
         End If
 
         Me.Text = "Clear Transactions..."
@@ -177,7 +178,7 @@ Public Class frmClearTransactions
             ' time picker.
             Filter &= "DTS >= '" _
                         & Format(dtpStartDate.Value, "yyyy-MM-dd") _
-                        & " " & Format(dtpStartTime.Value, "hh:mm:ss tt") & "'"
+                        & " " & Format(dtpStartTime.Value, "HH:mm:ss") & "'"
         End If
 
         ' Finish Date Finish Time
@@ -185,7 +186,7 @@ Public Class frmClearTransactions
             If Filter.Length > 0 Then Filter &= " AND "
             Filter &= "DTS <= '" _
                         & Format(dtpFinishDate.Value, "yyyy-MM-dd") _
-                        & " " & Format(dtpFinishTime.Value, "hh:mm:ss tt") & "'"
+                        & " " & Format(dtpFinishTime.Value, "HH:mm:ss") & "'"
         End If
 
         SQL = "DELETE FROM Transactions "
@@ -267,10 +268,10 @@ Public Class frmClearTransactions
         If FinishTimeSelected And Not FinishDateSelected Then Return False
 
         If StartDateSelected And StartTimeSelected And FinishDateSelected And FinishTimeSelected Then
-            ' Built like the DTS filter text. For example, 14:30:05 is written as "02:30:05 PM"
+            ' Built like the DTS filter text. For example, 14:30:05 is written as "14:30:05"
             ' after the yyyy-MM-dd date.
-            Dim StartDTS As Date = Format(dtpStartDate.Value, "yyyy-MM-dd") & " " & Format(dtpStartTime.Value, "hh:mm:ss tt")
-            Dim FinishDTS As Date = Format(dtpFinishDate.Value, "yyyy-MM-dd") & " " & Format(dtpFinishTime.Value, "hh:mm:ss tt")
+            Dim StartDTS As Date = Format(dtpStartDate.Value, "yyyy-MM-dd") & " " & Format(dtpStartTime.Value, "HH:mm:ss")
+            Dim FinishDTS As Date = Format(dtpFinishDate.Value, "yyyy-MM-dd") & " " & Format(dtpFinishTime.Value, "HH:mm:ss")
             ' Ensure finish is not earlier than start
             If DateDiff(DateInterval.Second, StartDTS, FinishDTS) < 0 Then Return False
         End If

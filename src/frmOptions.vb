@@ -46,9 +46,11 @@ Public Class frmOptions
             If .ShowDialog = DialogResult.OK Then
                 If DBStuff.RepairDB_SQLCE(.FileName) Then
                     MsgBox("Database repair successful.", MsgBoxStyle.Information, "Repair database result")
-                    ' The structure update runs only after a repair that reports success.
-                    DBStuff.UpdateDBStructure_SQLCE(.FileName)
-                    MsgBox("Database updates successful.", MsgBoxStyle.Information, "Update database result")
+                    ' The structure update runs only after a repair that reports success, and a
+                    ' failed update reports its own error instead of this message.
+                    If DBStuff.UpdateDBStructure_SQLCE(.FileName) Then
+                        MsgBox("Database updates successful.", MsgBoxStyle.Information, "Update database result")
+                    End If
                 End If
             End If
         End With

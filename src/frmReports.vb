@@ -1109,6 +1109,8 @@ Public Class frmReports
 
                 ' unload hourglass and display
                 frm.ShowDialog()
+                ' The report document is released once the viewer is closed.
+                If frm.CrystalReportViewer1.ReportSource IsNot Nothing Then frm.CrystalReportViewer1.ReportSource.Dispose()
 
             End Using
 

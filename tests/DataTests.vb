@@ -65,6 +65,7 @@ Public Class DataTests
     Public Sub ExportsTheLatestTransactionOfEachItem()
         Fresh()
         AddTransactions()
+        Exec("UPDATE Locations SET Description = 'Loc, ""Two""' WHERE LocationCode = 'L2'")
         For Each ext As String In {".xlsx", ".txt", ".csv"}
             Dim file As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString & ext)
             Dim result As Boolean
@@ -75,7 +76,7 @@ Public Class DataTests
                 Using package As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(file))
                     Dim ws As OfficeOpenXml.ExcelWorksheet = package.Workbook.Worksheets("Transactions")
                     Assert.Equal("ScanDTS", ws.Cells(1, 15).Value)
-                    Assert.Equal({"REF2", "OP1", "Operator One", "SN1", "L2", "Loc Two", "IT1", "Item One", "a1", "a2", "a3", "a4", "S1", "Broken"},
+                    Assert.Equal({"REF2", "OP1", "Operator One", "SN1", "L2", "Loc, ""Two""", "IT1", "Item One", "a1", "a2", "a3", "a4", "S1", "Broken"},
                                  Enumerable.Range(1, 14).Select(Function(c) CStr(ws.Cells(2, c).Value)).ToArray)
                     Assert.Equal(1, CInt(ws.Cells(2, 16).Value))
                     Assert.Equal(0, CInt(ws.Cells(2, 17).Value))
@@ -84,7 +85,7 @@ Public Class DataTests
                 End Using
             Else
                 Assert.Equal({"Reference,OperatorCode,OperatorDescription,SerialNo,LocationCode,LocationDescription,ItemCode,ItemDescription,AF1,AF2,AF3,AF4,StatusCode,StatusDescription,ScanDTS,ManualEntry,ManualEdit",
-                              "REF2,OP1,Operator One,SN1,L2,Loc Two,IT1,Item One,a1,a2,a3,a4,S1,Broken,03/01/2024 11:30:05,1,0",
+                              "REF2,OP1,Operator One,SN1,L2,""Loc, """"Two"""""",IT1,Item One,a1,a2,a3,a4,S1,Broken,03/01/2024 11:30:05,1,0",
                               "REF3,OP1,Operator One,SN1,L1,Loc One,IT2,,,,,,,,02/01/2024 09:00:00,1,0"},
                              IO.File.ReadAllLines(file))
             End If
@@ -153,6 +154,15 @@ Public Class DataTests
         Run(Sub() Assert.False(ImportLocations(DataFile(""))))
         Assert.Equal({"Import error!: The import file contains no data!"}, Messages.ToArray)
         Assert.Equal(2, Query("SELECT * FROM Locations").Rows.Count)
+
+        ' Nor does a file that cannot be read, here one that another program holds locked.
+        Dim locked As IO.FileInfo = DataFile("C,Five")
+        Using hold As New IO.FileStream(locked.FullName, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Run(Sub() Assert.False(ImportLocations(locked)))
+        End Using
+        Assert.Single(Messages)
+        Assert.StartsWith("Import error!: ", Messages(0))
+        Assert.Equal(2, Query("SELECT * FROM Locations").Rows.Count)
     End Sub
 
     <Fact>
@@ -185,6 +195,14 @@ Public Class DataTests
         Run(Sub() Assert.False(ExportTransactions(doc, "")))
         Assert.Empty(Messages)
         Assert.False(IO.File.Exists(doc))
+
+        ' A file that cannot be written: the error is shown and the progress window closed.
+        Run(Sub()
+                Assert.False(ExportTransactions(IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString, "x.txt"), ""))
+                Assert.Empty(Application.OpenForms.OfType(Of frmProgress))
+            End Sub)
+        Assert.Single(Messages)
+        Assert.StartsWith("Export error!: ", Messages(0))
 
         IO.File.WriteAllText(file, "not a workbook")
         Run(Sub() Assert.True(ExportTransactions(file, "")))

@@ -44,16 +44,26 @@ Public Class OptionsTests
         FromMain(Sub(m) m.ClearSelectedTRX_ToolStripMenuItem.PerformClick(),
                  Sub(d)
                      Dim f As frmClearTransactions = d
-                     f.cbOpID.Text = "OP1"
-                     f.cbStatus.Text = "ST1"
-                     ' A date without its time leaves OK disabled.
-                     f.dtpStartDate.Value = #12/15/2026#
-                     Assert.False(f.btnOK.Enabled)
-                     f.dtpStartTime.Value = #12/15/2026 2:00:00 PM#
-                     f.dtpFinishDate.Value = #12/15/2026#
-                     f.dtpFinishTime.Value = #12/15/2026 2:30:05 PM#
-                     Assert.True(f.btnOK.Enabled)
-                     f.btnOK.PerformClick()
+                     ' A culture without AM/PM designators: the afternoon bounds stay afternoon.
+                     Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                     Dim plain As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture.Clone
+                     plain.DateTimeFormat.AMDesignator = ""
+                     plain.DateTimeFormat.PMDesignator = ""
+                     Threading.Thread.CurrentThread.CurrentCulture = plain
+                     Try
+                         f.cbOpID.Text = "OP1"
+                         f.cbStatus.Text = "ST1"
+                         ' A date without its time leaves OK disabled.
+                         f.dtpStartDate.Value = #12/15/2026#
+                         Assert.False(f.btnOK.Enabled)
+                         f.dtpStartTime.Value = #12/15/2026 2:00:00 PM#
+                         f.dtpFinishDate.Value = #12/15/2026#
+                         f.dtpFinishTime.Value = #12/15/2026 2:30:05 PM#
+                         Assert.True(f.btnOK.Enabled)
+                         f.btnOK.PerformClick()
+                     Finally
+                         Threading.Thread.CurrentThread.CurrentCulture = culture
+                     End Try
                  End Sub)
         Assert.Equal({"Clear Transactions Result: 1 record deleted."}, Messages)
         Assert.Equal("after-finish,before-start,morning,other-op,other-status", Codes("SELECT SerialNo FROM Transactions ORDER BY SerialNo"))
@@ -116,6 +126,30 @@ Public Class OptionsTests
             End Sub)
         Assert.Single(Messages)
         Assert.StartsWith("Repair database error: ", Messages(0))
+        ' Repair in Tools > Options of a file whose structure update fails (a table without its
+        ' IDX key): the update's error is shown and not its success.
+        Dim broken As String = IO.Path.Combine(DataDir, "broken.sdf")
+        Using engine As New SqlCeEngine("Data Source=" & broken)
+            engine.CreateDatabase()
+        End Using
+        Using cn As New SqlCeConnection("Data Source=" & broken), cmd As New SqlCeCommand("CREATE TABLE Operators (OperatorCode nvarchar(50))", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Answers.Enqueue(DialogResult.Yes)
+        FromMain(Sub(m) m.OptionsToolStripMenuItem.PerformClick(),
+                 Sub(d)
+                     CType(d, frmOptions).btnRepair.PerformClick()
+                     CType(d, frmOptions).btnCancel.PerformClick()
+                 End Sub,
+                 Sub(fd)
+                     ' The file name box, then Open.
+                     fd.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "VALVONIA-LOGGER.sdf").Text = broken
+                     fd.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                 End Sub)
+        Assert.Equal(3, Messages.Count)
+        Assert.Equal("Repair database result: Database repair successful.", Messages(1))
+        Assert.StartsWith("Update database error: ", Messages(2))
         config.SQLCE_DBPath = file
         Dim row As DataRow = Query("SELECT OperatorCode, Ref, ManualEntry, ManualEdit FROM Transactions").Rows(0)
         Assert.Equal({"OLD", "", "0", "0"}, row.ItemArray.Select(Function(v) v.ToString))
