@@ -11,6 +11,20 @@ Public Class OptionsTests
         Return String.Join(",", Query(sql).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Function
 
+    ' A new database file holding what the statements make.
+    Private Shared Sub NewDatabase(ByVal file As String, ByVal ParamArray statements() As String)
+        Using engine As New SqlCeEngine("Data Source=" & file)
+            engine.CreateDatabase()
+        End Using
+        Using cn As New SqlCeConnection("Data Source=" & file), cmd As New SqlCeCommand("", cn)
+            cn.Open()
+            For Each sql As String In statements
+                cmd.CommandText = sql
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ClearSelectedItemsDeletesTheMatchingItems()
         Fresh()
@@ -102,17 +116,8 @@ Public Class OptionsTests
     Public Sub RepairUpdatesAnOlderDatabaseAndShrinkKeepsItsRows()
         Fresh()
         Dim file As String = IO.Path.Combine(DataDir, "old.sdf")
-        Using engine As New SqlCeEngine("Data Source=" & file)
-            engine.CreateDatabase()
-        End Using
-        Using cn As New SqlCeConnection("Data Source=" & file), cmd As New SqlCeCommand("", cn)
-            cn.Open()
-            For Each sql As String In {"CREATE TABLE Transactions (IDX nvarchar(50) NOT NULL PRIMARY KEY, recIDX nvarchar(50), OperatorCode nvarchar(50), SerialNo nvarchar(50), LocationCode nvarchar(50), ItemCode nvarchar(50), StatusCode nvarchar(50), DTS datetime)",
-                                       "INSERT INTO Transactions (IDX, OperatorCode) VALUES ('1', 'OLD')"}
-                cmd.CommandText = sql
-                cmd.ExecuteNonQuery()
-            Next
-        End Using
+        NewDatabase(file, "CREATE TABLE Transactions (IDX nvarchar(50) NOT NULL PRIMARY KEY, recIDX nvarchar(50), OperatorCode nvarchar(50), SerialNo nvarchar(50), LocationCode nvarchar(50), ItemCode nvarchar(50), StatusCode nvarchar(50), DTS datetime)",
+                    "INSERT INTO Transactions (IDX, OperatorCode) VALUES ('1', 'OLD')")
         Dim garbage As String = IO.Path.Combine(DataDir, "garbage.sdf")
         IO.File.WriteAllText(garbage, New String("x"c, 4096))
         Run(Sub()
@@ -129,13 +134,7 @@ Public Class OptionsTests
         ' Repair in Tools > Options of a file whose structure update fails (a table without its
         ' IDX key): the update's error is shown and not its success.
         Dim broken As String = IO.Path.Combine(DataDir, "broken.sdf")
-        Using engine As New SqlCeEngine("Data Source=" & broken)
-            engine.CreateDatabase()
-        End Using
-        Using cn As New SqlCeConnection("Data Source=" & broken), cmd As New SqlCeCommand("CREATE TABLE Operators (OperatorCode nvarchar(50))", cn)
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
+        NewDatabase(broken, "CREATE TABLE Operators (OperatorCode nvarchar(50))")
         Answers.Enqueue(DialogResult.Yes)
         FromMain(Sub(m) m.OptionsToolStripMenuItem.PerformClick(),
                  Sub(d)
