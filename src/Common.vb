@@ -92,7 +92,7 @@ Err_Description:
     'Reads the application parameters to the INI file
     'and returns true if successful or false if not.
     Public Function ReadINIfile() As Boolean
-        Dim ServerName As String
+        Dim SectionName As String
         Dim ParameterName As String
         Dim IntegerValue As Integer
         Dim StringValue As String
@@ -122,185 +122,185 @@ Err_Description:
             myIniFile = New IniFile(IniFileName)
 
             'read parameters from INI file
-            ServerName = My.Application.Info.AssemblyName.ToString & " Parameters"
+            SectionName = My.Application.Info.AssemblyName.ToString & " Parameters"
             ParameterName = "ServerType"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, ServerTypes.SQLCE)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, ServerTypes.SQLCE)
             config.ServerType = IntegerValue
 
             '=============================================================
             ParameterName = "SQLCE_DBPath"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.SQLCE_DBPath = StringValue
 
             ParameterName = "SQLCE_Connection_Timeout"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, 15)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, 15)
             config.SQLCE_Connection_Timeout = IntegerValue
 
             ParameterName = "SQLCE_Execution_Timeout"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, 30)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, 30)
             config.SQLCE_Execution_Timeout = IntegerValue
 
             ParameterName = "SQLCE_Max_DB_Size"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, 256)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, 256)
             config.SQLCE_Max_DB_Size = IntegerValue
             '=============================================================
             ParameterName = "DBE_ServerName"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.DBE_ServerName = StringValue
 
             ParameterName = "DBE_DatabaseName"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "VALVONIA-Logger")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "VALVONIA-Logger")
             config.DBE_DatabaseName = StringValue
 
             ParameterName = "DBE_Username"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.DBE_Username = StringValue
 
             ParameterName = "DBE_Password"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.DBE_Password = StringValue
 
             ParameterName = "DBE_Connection_Timeout"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, 15)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, 15)
             config.DBE_Connection_Timeout = IntegerValue
 
             ParameterName = "DBE_Execution_Timeout"
-            IntegerValue = myIniFile.GetInteger(ServerName, ParameterName, 0)
+            IntegerValue = myIniFile.GetInteger(SectionName, ParameterName, 0)
             config.DBE_Execution_Timeout = IntegerValue
             '=============================================================
             ParameterName = "AF1"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.AF1 = StringValue
 
             ParameterName = "AF2"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.AF2 = StringValue
 
             ParameterName = "AF3"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.AF3 = StringValue
 
             ParameterName = "AF4"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.AF4 = StringValue
 
             ParameterName = "MAXIMIZED"
-            BooleanValue = myIniFile.GetBoolean(ServerName, ParameterName, False)
+            BooleanValue = myIniFile.GetBoolean(SectionName, ParameterName, False)
             config.Maximized = BooleanValue
 
             ParameterName = "ASK4REF"
-            BooleanValue = myIniFile.GetBoolean(ServerName, ParameterName, True)
+            BooleanValue = myIniFile.GetBoolean(SectionName, ParameterName, True)
             config.Ask4Ref = BooleanValue
 
             '=============================================================
 
             ParameterName = "BLP_LastPrinterUsed"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_LastPrinterUsed = StringValue
 
             ParameterName = "BLP_PrinterType"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_PrinterType = StringValue
 
             ParameterName = "BLP_MediaType"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_MediaType = StringValue
 
             ParameterName = "BLP_LabelType"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_LabelType = StringValue
 
             ParameterName = "BLP_cbLine1_OPERATOR"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine1_OPERATOR = StringValue
 
             ParameterName = "BLP_cbLine2_OPERATOR"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine2_OPERATOR = StringValue
 
             ParameterName = "BLP_cbLine3_OPERATOR"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine3_OPERATOR = StringValue
 
             ParameterName = "BLP_cbLine4_OPERATOR"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine4_OPERATOR = StringValue
 
             ParameterName = "BLP_cbLine1_LOCATION"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine1_LOCATION = StringValue
 
             ParameterName = "BLP_cbLine2_LOCATION"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine2_LOCATION = StringValue
 
             ParameterName = "BLP_cbLine3_LOCATION"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine3_LOCATION = StringValue
 
             ParameterName = "BLP_cbLine4_LOCATION"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine4_LOCATION = StringValue
 
             ParameterName = "BLP_cbLine1_STATUS"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine1_STATUS = StringValue
 
             ParameterName = "BLP_cbLine2_STATUS"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine2_STATUS = StringValue
 
             ParameterName = "BLP_cbLine3_STATUS"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine3_STATUS = StringValue
 
             ParameterName = "BLP_cbLine4_STATUS"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine4_STATUS = StringValue
 
             ParameterName = "BLP_cbLine1_ITEM"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine1_ITEM = StringValue
 
             ParameterName = "BLP_cbLine2_ITEM"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine2_ITEM = StringValue
 
             ParameterName = "BLP_cbLine3_ITEM"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine3_ITEM = StringValue
 
             ParameterName = "BLP_cbLine4_ITEM"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.BLP_cbLine4_ITEM = StringValue
 
             '=============================================================
 
             ParameterName = "VALVONIA_TRX_Path"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, "")
+            StringValue = myIniFile.GetString(SectionName, ParameterName, "")
             config.VALVONIA_TRX_Path = StringValue
 
             ParameterName = "OperatorPath"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, _
+            StringValue = myIniFile.GetString(SectionName, ParameterName, _
                 System.Environment.GetFolderPath( _
                 Environment.SpecialFolder.Personal).ToString)
             config.OperatorPath = StringValue
 
 
             ParameterName = "LocationPath"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, _
+            StringValue = myIniFile.GetString(SectionName, ParameterName, _
                 System.Environment.GetFolderPath( _
                 Environment.SpecialFolder.Personal).ToString)
             config.LocationPath = StringValue
 
             ParameterName = "ItemPath"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, _
+            StringValue = myIniFile.GetString(SectionName, ParameterName, _
                 System.Environment.GetFolderPath( _
                 Environment.SpecialFolder.Personal).ToString)
             config.ItemPath = StringValue
 
             ParameterName = "StatusPath"
-            StringValue = myIniFile.GetString(ServerName, ParameterName, _
+            StringValue = myIniFile.GetString(SectionName, ParameterName, _
                 System.Environment.GetFolderPath( _
                 Environment.SpecialFolder.Personal).ToString)
             config.StatusPath = StringValue
@@ -316,13 +316,13 @@ err_desc:
     ' Save all parameters to INI file
     ' Return True if successful, false if no.
     Public Function WriteINIfile() As Boolean
-        Dim ServerName As String
+        Dim SectionName As String
         Dim ParameterName As String
         Dim myIniFile As IniFile
         Dim IniFileName As String
         Dim w As String
         Try
-            ServerName = ""
+            SectionName = ""
             ParameterName = ""
             w = System.Environment.GetFolderPath( _
             Environment.SpecialFolder.CommonApplicationData).ToString & "\" & My.Application.Info.CompanyName.ToString & "\" & My.Application.Info.AssemblyName.ToString
@@ -344,143 +344,143 @@ err_desc:
             myIniFile = New IniFile(IniFileName)
 
             'write parameters to INI file
-            ServerName = My.Application.Info.AssemblyName.ToString & " Parameters"
+            SectionName = My.Application.Info.AssemblyName.ToString & " Parameters"
 
             ParameterName = "ServerType"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.ServerType)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.ServerType)
 
             '==================================================================================
             ParameterName = "SQLCE_DBpath"
-            myIniFile.WriteString(ServerName, ParameterName, config.SQLCE_DBPath)
+            myIniFile.WriteString(SectionName, ParameterName, config.SQLCE_DBPath)
 
             ParameterName = "SQLCE_Connection_Timeout"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.SQLCE_Connection_Timeout)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.SQLCE_Connection_Timeout)
 
             ParameterName = "SQLCE_Execution_Timeout"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.SQLCE_Execution_Timeout)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.SQLCE_Execution_Timeout)
 
             ParameterName = "SQLCE_Max_DB_Size"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.SQLCE_Max_DB_Size)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.SQLCE_Max_DB_Size)
             '==================================================================================
             ParameterName = "DBE_ServerName"
-            myIniFile.WriteString(ServerName, ParameterName, config.DBE_ServerName)
+            myIniFile.WriteString(SectionName, ParameterName, config.DBE_ServerName)
 
             ParameterName = "DBE_DatabaseName"
-            myIniFile.WriteString(ServerName, ParameterName, config.DBE_DatabaseName)
+            myIniFile.WriteString(SectionName, ParameterName, config.DBE_DatabaseName)
 
             ParameterName = "DBE_Username"
-            myIniFile.WriteString(ServerName, ParameterName, config.DBE_Username)
+            myIniFile.WriteString(SectionName, ParameterName, config.DBE_Username)
 
             ParameterName = "DBE_Password"
-            myIniFile.WriteString(ServerName, ParameterName, config.DBE_Password)
+            myIniFile.WriteString(SectionName, ParameterName, config.DBE_Password)
 
             ParameterName = "DBE_Connection_Timeout"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.DBE_Connection_Timeout)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.DBE_Connection_Timeout)
 
             ParameterName = "DBE_Execution_Timeout"
-            myIniFile.WriteInteger(ServerName, ParameterName, config.DBE_Execution_Timeout)
+            myIniFile.WriteInteger(SectionName, ParameterName, config.DBE_Execution_Timeout)
             '==================================================================================
             ParameterName = "AF1"
-            myIniFile.WriteString(ServerName, ParameterName, config.AF1)
+            myIniFile.WriteString(SectionName, ParameterName, config.AF1)
 
             ParameterName = "AF2"
-            myIniFile.WriteString(ServerName, ParameterName, config.AF2)
+            myIniFile.WriteString(SectionName, ParameterName, config.AF2)
 
             ParameterName = "AF3"
-            myIniFile.WriteString(ServerName, ParameterName, config.AF3)
+            myIniFile.WriteString(SectionName, ParameterName, config.AF3)
 
             ParameterName = "AF4"
-            myIniFile.WriteString(ServerName, ParameterName, config.AF4)
+            myIniFile.WriteString(SectionName, ParameterName, config.AF4)
 
             ParameterName = "MAXIMIZED"
-            myIniFile.WriteBoolean(ServerName, ParameterName, config.Maximized)
+            myIniFile.WriteBoolean(SectionName, ParameterName, config.Maximized)
 
             ParameterName = "ASK4REF"
-            myIniFile.WriteBoolean(ServerName, ParameterName, config.Ask4Ref)
+            myIniFile.WriteBoolean(SectionName, ParameterName, config.Ask4Ref)
 
             '==================================================================================
             ParameterName = "BLP_LastPrinterUsed"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_LastPrinterUsed)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_LastPrinterUsed)
 
             ParameterName = "BLP_PrinterType"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_PrinterType)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_PrinterType)
 
             ParameterName = "BLP_MediaType"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_MediaType)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_MediaType)
 
 
             ParameterName = "BLP_LabelType"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_LabelType)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_LabelType)
 
 
             ParameterName = "BLP_cbLine1_OPERATOR"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine1_OPERATOR)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine1_OPERATOR)
 
             ParameterName = "BLP_cbLine2_OPERATOR"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine2_OPERATOR)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine2_OPERATOR)
 
             ParameterName = "BLP_cbLine3_OPERATOR"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine3_OPERATOR)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine3_OPERATOR)
 
             ParameterName = "BLP_cbLine4_OPERATOR"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine4_OPERATOR)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine4_OPERATOR)
 
 
             ParameterName = "BLP_cbLine1_LOCATION"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine1_LOCATION)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine1_LOCATION)
 
             ParameterName = "BLP_cbLine2_LOCATION"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine2_LOCATION)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine2_LOCATION)
 
             ParameterName = "BLP_cbLine3_LOCATION"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine3_LOCATION)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine3_LOCATION)
 
             ParameterName = "BLP_cbLine4_LOCATION"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine4_LOCATION)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine4_LOCATION)
 
 
             ParameterName = "BLP_cbLine1_STATUS"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine1_STATUS)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine1_STATUS)
 
             ParameterName = "BLP_cbLine2_STATUS"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine2_STATUS)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine2_STATUS)
 
             ParameterName = "BLP_cbLine3_STATUS"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine3_STATUS)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine3_STATUS)
 
             ParameterName = "BLP_cbLine4_STATUS"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine4_STATUS)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine4_STATUS)
 
 
             ParameterName = "BLP_cbLine1_ITEM"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine1_ITEM)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine1_ITEM)
 
             ParameterName = "BLP_cbLine2_ITEM"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine2_ITEM)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine2_ITEM)
 
             ParameterName = "BLP_cbLine3_ITEM"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine3_ITEM)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine3_ITEM)
 
             ParameterName = "BLP_cbLine4_ITEM"
-            myIniFile.WriteString(ServerName, ParameterName, config.BLP_cbLine4_ITEM)
+            myIniFile.WriteString(SectionName, ParameterName, config.BLP_cbLine4_ITEM)
 
             '==================================================================================
 
             ParameterName = "VALVONIA_TRX_Path"
-            myIniFile.WriteString(ServerName, ParameterName, config.VALVONIA_TRX_Path)
+            myIniFile.WriteString(SectionName, ParameterName, config.VALVONIA_TRX_Path)
 
             ParameterName = "OperatorPath"
-            myIniFile.WriteString(ServerName, ParameterName, config.OperatorPath)
+            myIniFile.WriteString(SectionName, ParameterName, config.OperatorPath)
 
 
             ParameterName = "LocationPath"
-            myIniFile.WriteString(ServerName, ParameterName, config.LocationPath)
+            myIniFile.WriteString(SectionName, ParameterName, config.LocationPath)
 
             ParameterName = "ItemPath"
-            myIniFile.WriteString(ServerName, ParameterName, config.ItemPath)
+            myIniFile.WriteString(SectionName, ParameterName, config.ItemPath)
 
             ParameterName = "StatusPath"
-            myIniFile.WriteString(ServerName, ParameterName, config.StatusPath)
+            myIniFile.WriteString(SectionName, ParameterName, config.StatusPath)
 
             Return True
         Catch ex As Exception
@@ -493,7 +493,7 @@ err_desc:
     'Creates the default INI file of the application
     'and returns true if successful or false if not.
     Private Function CreateDefaultINIFile(ByVal lpFilename As String) As Boolean
-        Dim ServerName As String
+        Dim SectionName As String
         Dim myIniFile As IniFile
         Dim w As String
         Try
@@ -506,72 +506,72 @@ err_desc:
             'NOTE: Do not localize this for the DallaRex typically can only have one language.
             'Warning: are you sure you can guarantee to span this parameter name accross multiple versions?
             'One way to span version-specific parameters is to append the assembly version ie "MainDb" & My.Application.Info.Version.ToString
-            ServerName = My.Application.Info.AssemblyName.ToString & " Parameters"
+            SectionName = My.Application.Info.AssemblyName.ToString & " Parameters"
             With myIniFile
-                .WriteInteger(ServerName, "ServerType", Common.ServerTypes.SQLCE)
+                .WriteInteger(SectionName, "ServerType", Common.ServerTypes.SQLCE)
 
-                .WriteString(ServerName, "SQLCE_DBPath", w & "\VALVONIA-LOGGER.sdf")
-                .WriteInteger(ServerName, "SQLCE_Connection_Timeout", 15)
-                .WriteInteger(ServerName, "SQLCE_Execution_Timeout", 30)
-                .WriteInteger(ServerName, "SQLCE_Max_DB_Size", 256)
+                .WriteString(SectionName, "SQLCE_DBPath", w & "\VALVONIA-LOGGER.sdf")
+                .WriteInteger(SectionName, "SQLCE_Connection_Timeout", 15)
+                .WriteInteger(SectionName, "SQLCE_Execution_Timeout", 30)
+                .WriteInteger(SectionName, "SQLCE_Max_DB_Size", 256)
 
-                .WriteString(ServerName, "DBE_ServerName", "")
-                .WriteString(ServerName, "DBE_DatabaseName", "VALVONIA-LOGGER")
-                .WriteString(ServerName, "DBE_Username", "")
-                .WriteString(ServerName, "DBE_Password", "")
-                .WriteInteger(ServerName, "DBE_Connection_Timeout", 15)
-                .WriteInteger(ServerName, "DBE_Execution_Timeout", 0)
+                .WriteString(SectionName, "DBE_ServerName", "")
+                .WriteString(SectionName, "DBE_DatabaseName", "VALVONIA-LOGGER")
+                .WriteString(SectionName, "DBE_Username", "")
+                .WriteString(SectionName, "DBE_Password", "")
+                .WriteInteger(SectionName, "DBE_Connection_Timeout", 15)
+                .WriteInteger(SectionName, "DBE_Execution_Timeout", 0)
 
-                .WriteString(ServerName, "AF1", "")
-                .WriteString(ServerName, "AF2", "")
-                .WriteString(ServerName, "AF3", "")
-                .WriteString(ServerName, "AF4", "")
-                .WriteBoolean(ServerName, "MAXIMIZED", False)
-                .WriteBoolean(ServerName, "ASK4REF", True)
+                .WriteString(SectionName, "AF1", "")
+                .WriteString(SectionName, "AF2", "")
+                .WriteString(SectionName, "AF3", "")
+                .WriteString(SectionName, "AF4", "")
+                .WriteBoolean(SectionName, "MAXIMIZED", False)
+                .WriteBoolean(SectionName, "ASK4REF", True)
 
-                .WriteString(ServerName, "BLP_LastPrinterUsed", "")
-                .WriteString(ServerName, "BLP_PrinterType", "")
-                .WriteString(ServerName, "BLP_MediaType", "")
-                .WriteString(ServerName, "BLP_LabelType", "")
+                .WriteString(SectionName, "BLP_LastPrinterUsed", "")
+                .WriteString(SectionName, "BLP_PrinterType", "")
+                .WriteString(SectionName, "BLP_MediaType", "")
+                .WriteString(SectionName, "BLP_LabelType", "")
 
                 'WRITE LABEL TEMPLATE SETTINGS
-                .WriteString(ServerName, "BLP_cbLine1_OPERATOR", "")
-                .WriteString(ServerName, "BLP_cbLine2_OPERATOR", "")
-                .WriteString(ServerName, "BLP_cbLine3_OPERATOR", "")
-                .WriteString(ServerName, "BLP_cbLine4_OPERATOR", "")
+                .WriteString(SectionName, "BLP_cbLine1_OPERATOR", "")
+                .WriteString(SectionName, "BLP_cbLine2_OPERATOR", "")
+                .WriteString(SectionName, "BLP_cbLine3_OPERATOR", "")
+                .WriteString(SectionName, "BLP_cbLine4_OPERATOR", "")
 
-                .WriteString(ServerName, "BLP_cbLine1_LOCATION", "")
-                .WriteString(ServerName, "BLP_cbLine2_LOCATION", "")
-                .WriteString(ServerName, "BLP_cbLine3_LOCATION", "")
-                .WriteString(ServerName, "BLP_cbLine4_LOCATION", "")
+                .WriteString(SectionName, "BLP_cbLine1_LOCATION", "")
+                .WriteString(SectionName, "BLP_cbLine2_LOCATION", "")
+                .WriteString(SectionName, "BLP_cbLine3_LOCATION", "")
+                .WriteString(SectionName, "BLP_cbLine4_LOCATION", "")
 
-                .WriteString(ServerName, "BLP_cbLine1_STATUS", "")
-                .WriteString(ServerName, "BLP_cbLine2_STATUS", "")
-                .WriteString(ServerName, "BLP_cbLine3_STATUS", "")
-                .WriteString(ServerName, "BLP_cbLine4_STATUS", "")
+                .WriteString(SectionName, "BLP_cbLine1_STATUS", "")
+                .WriteString(SectionName, "BLP_cbLine2_STATUS", "")
+                .WriteString(SectionName, "BLP_cbLine3_STATUS", "")
+                .WriteString(SectionName, "BLP_cbLine4_STATUS", "")
 
-                .WriteString(ServerName, "BLP_cbLine1_ITEM", "")
-                .WriteString(ServerName, "BLP_cbLine2_ITEM", "")
-                .WriteString(ServerName, "BLP_cbLine3_ITEM", "")
-                .WriteString(ServerName, "BLP_cbLine4_ITEM", "")
+                .WriteString(SectionName, "BLP_cbLine1_ITEM", "")
+                .WriteString(SectionName, "BLP_cbLine2_ITEM", "")
+                .WriteString(SectionName, "BLP_cbLine3_ITEM", "")
+                .WriteString(SectionName, "BLP_cbLine4_ITEM", "")
 
-                .WriteString(ServerName, "OperatorPath", _
+                .WriteString(SectionName, "OperatorPath", _
                     System.Environment.GetFolderPath( _
                     Environment.SpecialFolder.Personal).ToString)
 
-                .WriteString(ServerName, "LocationPath", _
+                .WriteString(SectionName, "LocationPath", _
                     System.Environment.GetFolderPath( _
                     Environment.SpecialFolder.Personal).ToString)
 
-                .WriteString(ServerName, "ItemPath", _
+                .WriteString(SectionName, "ItemPath", _
                     System.Environment.GetFolderPath( _
                     Environment.SpecialFolder.Personal).ToString)
 
-                .WriteString(ServerName, "StatusPath", _
+                .WriteString(SectionName, "StatusPath", _
                     System.Environment.GetFolderPath( _
                     Environment.SpecialFolder.Personal).ToString)
 
-                .WriteString(ServerName, "VALVONIA_TRX_Path", "")
+                .WriteString(SectionName, "VALVONIA_TRX_Path", "")
 
             End With
 
