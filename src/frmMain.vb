@@ -84,9 +84,7 @@ Public Class frmMain
         .FileName = CStr(IIf(Not (IsDirectory(config.LocationPath)), IO.Path.GetFileName(config.LocationPath), ""))
         .Filter = "Text Files (*.txt, *.csv)|*.txt;*.csv"
         .FilterIndex = 1
-        Dim dr As DialogResult = .ShowDialog
-
-        If dr = Windows.Forms.DialogResult.OK Then
+        If .ShowDialog = Windows.Forms.DialogResult.OK Then
           Dim fi As New FileInfo(.FileName)
           ' The file is checked again because it may have gone since it was picked.
           If Not (fi.Exists) Then
@@ -117,9 +115,7 @@ Public Class frmMain
         .FileName = CStr(IIf(Not (IsDirectory(config.OperatorPath)), IO.Path.GetFileName(config.OperatorPath), ""))
         .Filter = "Text Files (*.txt, *.csv)|*.txt;*.csv"
         .FilterIndex = 1
-        Dim dr As DialogResult = .ShowDialog
-
-        If dr = Windows.Forms.DialogResult.OK Then
+        If .ShowDialog = Windows.Forms.DialogResult.OK Then
           Dim fi As New FileInfo(.FileName)
           If Not (fi.Exists) Then
             MsgBox("Selected import file does not exist!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, " Import error")
@@ -336,9 +332,7 @@ Public Class frmMain
         .FileName = CStr(IIf(Not (IsDirectory(config.ItemPath)), IO.Path.GetFileName(config.ItemPath), ""))
         .Filter = "Text Files (*.txt, *.csv)|*.txt;*.csv"
         .FilterIndex = 1
-        Dim dr As DialogResult = .ShowDialog
-
-        If dr = Windows.Forms.DialogResult.OK Then
+        If .ShowDialog = Windows.Forms.DialogResult.OK Then
           Dim fi As New FileInfo(.FileName)
           If Not (fi.Exists) Then
             MsgBox("Selected import file does not exist!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, " Import error")
@@ -358,10 +352,7 @@ Public Class frmMain
     End Try
   End Sub
 
-  ''' <summary>
-  ''' Despite its name, this handles the Edit &gt; Items menu entry.
-  ''' </summary>
-  Private Sub RoutesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemsToolStripMenuItem.Click
+  Private Sub ItemsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemsToolStripMenuItem.Click
     Try
       Using frmEditItems_New = New frmEditItems
         With frmEditItems_New
@@ -381,9 +372,7 @@ Public Class frmMain
         .FileName = CStr(IIf(Not (IsDirectory(config.StatusPath)), IO.Path.GetFileName(config.StatusPath), ""))
         .Filter = "Text Files (*.txt, *.csv)|*.txt;*.csv"
         .FilterIndex = 1
-        Dim dr As DialogResult = .ShowDialog
-
-        If dr = Windows.Forms.DialogResult.OK Then
+        If .ShowDialog = Windows.Forms.DialogResult.OK Then
           Dim fi As New FileInfo(.FileName)
           If Not (fi.Exists) Then
             MsgBox("Selected import file does not exist!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, " Import error")
@@ -422,8 +411,7 @@ Public Class frmMain
       .OverwritePrompt = True
       If (.ShowDialog() = DialogResult.OK) Then
         ' The extension is checked because a typed file name can bypass the filter.
-        Dim fname As String = Path.GetExtension(.FileName).ToLower
-        Select Case fname
+        Select Case Path.GetExtension(.FileName).ToLower
           Case ".xls", ".xlsx", ".txt", ".csv"
             ExportTransactions(.FileName, "")
           Case Else
