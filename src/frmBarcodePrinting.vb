@@ -20,7 +20,7 @@ Public Class frmBarcodePrinting
 
         With Me.cbPrinterType
             .Items.Clear()
-            .Items.Add("Toshiba EV4T-GS13-QM-R")
+            .Items.Add(PrinterTypes.Toshiba_EV4T_GS13_QM_R)
             Try
                 iPrinterTypeArraySearchResult = .FindStringExact(Common.config.BLP_PrinterType)
                 ' FindStringExact returns -1 for a saved name that is not in the list, and that
@@ -34,7 +34,7 @@ Public Class frmBarcodePrinting
 
         With Me.cbMediaType
             .Items.Clear()
-            .Items.Add("Z-Select 70mm x 32mm")
+            .Items.Add(MediaTypes.ZSelect_70x32)
             Try
                 iMediaTypeArraySearchResult = .FindStringExact(Common.config.BLP_MediaType)
                 .SelectedIndex = IIf(iMediaTypeArraySearchResult < 0, 0, iMediaTypeArraySearchResult)
@@ -85,7 +85,7 @@ Public Class frmBarcodePrinting
     ''' </summary>
     Private Sub ResetForm(ByVal mode As String)
 
-        If mode = "Operators" Then
+        If mode = LabelTypes._Operator Then
 
             ' The index order here must match the Select Case in tsbSearchbtn_Click: 0 All, 1
             ' code, 2 Description, and for items 3 to 6 the additional fields.
@@ -179,7 +179,7 @@ Public Class frmBarcodePrinting
                 End Try
 
             End With
-        ElseIf mode = "Locations" Then
+        ElseIf mode = LabelTypes.Location Then
 
             With Me.cbFieldCombo
                 .Items.Clear()
@@ -265,7 +265,7 @@ Public Class frmBarcodePrinting
                 End Try
 
             End With
-        ElseIf mode = "Statuses" Then
+        ElseIf mode = LabelTypes.Status Then
 
             With Me.cbFieldCombo
                 .Items.Clear()
@@ -492,9 +492,9 @@ Public Class frmBarcodePrinting
     Private Sub tsbSearchbtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSearchbtn.Click
 
         Dim SearchText As String = ""
-        Dim SearchTerm As String = ""
+        Dim SortColumn As String = ""
         Dim SearchComparison As String = ""
-        Dim FieldList As String = ""
+        Dim WhereClause As String = ""
         Dim SQL As String = ""
 
         SearchText = Me.tsbSearch.Text.Trim
@@ -528,22 +528,22 @@ Public Class frmBarcodePrinting
                     Case 0 ' All
                         ' All compares every listed column against the one parameter and sorts by
                         ' the code column.
-                        FieldList = "WHERE [OperatorCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = "Operator Code"
+                        WhereClause = "WHERE [OperatorCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = "Operator Code"
                     Case 1 ' Operator Code
-                        FieldList = "WHERE [OperatorCode] " & SearchComparison & " @SearchText"
+                        WhereClause = "WHERE [OperatorCode] " & SearchComparison & " @SearchText"
                         ' The selected text is used later to find the grid column to sort on, so
                         ' it must equal the column alias in the SELECT above.
-                        SearchTerm = CStr(.SelectedItem)
+                        SortColumn = CStr(.SelectedItem)
                     Case 2 ' Description
-                        FieldList = "WHERE [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case Else
                         Exit Sub
                 End Select
             End With
 
-            SQL += FieldList
+            SQL += WhereClause
 
         ElseIf Me.tsbLocations.Checked Then
 
@@ -559,20 +559,20 @@ Public Class frmBarcodePrinting
             With Me.cbFieldCombo
                 Select Case .SelectedIndex
                     Case 0 ' All
-                        FieldList = "WHERE [LocationCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = "Location Code"
+                        WhereClause = "WHERE [LocationCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = "Location Code"
                     Case 1 ' Location Code
-                        FieldList = "WHERE [LocationCode] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [LocationCode] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 2 ' Description
-                        FieldList = "WHERE [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case Else
                         Exit Sub
                 End Select
             End With
 
-            SQL += FieldList
+            SQL += WhereClause
 
         ElseIf Me.tsbStatus.Checked Then
 
@@ -588,20 +588,20 @@ Public Class frmBarcodePrinting
             With Me.cbFieldCombo
                 Select Case .SelectedIndex
                     Case 0 ' All
-                        FieldList = "WHERE [StatusCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = "Status Code"
+                        WhereClause = "WHERE [StatusCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = "Status Code"
                     Case 1 ' Status Code
-                        FieldList = "WHERE [StatusCode] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [StatusCode] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 2 ' Description
-                        FieldList = "WHERE [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case Else
                         Exit Sub
                 End Select
             End With
 
-            SQL += FieldList
+            SQL += WhereClause
 
         Else
 
@@ -623,32 +623,32 @@ Public Class frmBarcodePrinting
             With Me.cbFieldCombo
                 Select Case .SelectedIndex
                     Case 0 ' All
-                        FieldList = "WHERE [ItemCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText OR [AF1] " & SearchComparison & " @SearchText OR [AF2] " & SearchComparison & " @SearchText OR [AF3] " & SearchComparison & " @SearchText OR [AF4] " & SearchComparison & " @SearchText"
-                        SearchTerm = "Item Code"
+                        WhereClause = "WHERE [ItemCode] " & SearchComparison & " @SearchText OR [Description] " & SearchComparison & " @SearchText OR [AF1] " & SearchComparison & " @SearchText OR [AF2] " & SearchComparison & " @SearchText OR [AF3] " & SearchComparison & " @SearchText OR [AF4] " & SearchComparison & " @SearchText"
+                        SortColumn = "Item Code"
                     Case 1 ' Item Code
-                        FieldList = "WHERE [ItemCode] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [ItemCode] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 2 ' Description
-                        FieldList = "WHERE [Description] " & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [Description] " & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 3 ' AF1
-                        FieldList = "WHERE [AF1]" & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [AF1]" & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 4 ' AF2
-                        FieldList = "WHERE [AF2]" & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [AF2]" & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 5 ' AF3
-                        FieldList = "WHERE [AF3]" & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [AF3]" & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case 6 ' AF4
-                        FieldList = "WHERE [AF4]" & SearchComparison & " @SearchText"
-                        SearchTerm = CStr(.SelectedItem)
+                        WhereClause = "WHERE [AF4]" & SearchComparison & " @SearchText"
+                        SortColumn = CStr(.SelectedItem)
                     Case Else
                         Exit Sub
                 End Select
             End With
 
-            SQL += FieldList
+            SQL += WhereClause
 
         End If
 
@@ -658,25 +658,25 @@ Public Class frmBarcodePrinting
 
             Select Case Common.config.ServerType
                 Case ServerTypes.SQLCE
-                    Dim cmd_SQLCE As New SqlCeDataAdapter(SQL, cn_SQLCE)
-                    cmd_SQLCE.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText)
+                    Dim da_SQLCE As New SqlCeDataAdapter(SQL, cn_SQLCE)
+                    da_SQLCE.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText)
                     ' Fill names the first result table "Table". This mapping renames it so that
                     ' DataMember below can find it.
-                    cmd_SQLCE.TableMappings.Add("Table", "SearchResults")
-                    cmd_SQLCE.Fill(ds)
-                    cmd_SQLCE.Dispose()
+                    da_SQLCE.TableMappings.Add("Table", "SearchResults")
+                    da_SQLCE.Fill(ds)
+                    da_SQLCE.Dispose()
                 Case ServerTypes.DBENGINE
-                    Dim cmd_SQL As New SqlDataAdapter(SQL, cn_SQL)
-                    cmd_SQL.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText)
-                    cmd_SQL.TableMappings.Add("Table", "SearchResults")
-                    cmd_SQL.Fill(ds)
-                    cmd_SQL.Dispose()
+                    Dim da_SQL As New SqlDataAdapter(SQL, cn_SQL)
+                    da_SQL.SelectCommand.Parameters.AddWithValue("@SearchText", SearchText)
+                    da_SQL.TableMappings.Add("Table", "SearchResults")
+                    da_SQL.Fill(ds)
+                    da_SQL.Dispose()
             End Select
 
             Me.dgSearch.DataSource = ds
             Me.dgSearch.DataMember = "SearchResults"
 
-            Me.dgSearch.Sort(Me.dgSearch.Columns(SearchTerm), ComponentModel.ListSortDirection.Ascending)
+            Me.dgSearch.Sort(Me.dgSearch.Columns(SortColumn), ComponentModel.ListSortDirection.Ascending)
 
 
             ' Binding selects the first row. Clearing it means nothing prints until the user picks
@@ -702,11 +702,11 @@ Public Class frmBarcodePrinting
 
         Me.lblSelectedCounter.Text = Me.dgSearch.SelectedRows.Count.ToString & " of " & Me.dgSearch.RowCount.ToString & " selected"
 
-        Dim isLineItem As Boolean = IIf(Me.cbLine1.SelectedIndex > 0 Or Me.cbLine2.SelectedIndex > 0 Or Me.cbLine3.SelectedIndex > 0 Or Me.cbLine4.SelectedIndex > 0, True, False)
+        Dim isLineItem As Boolean = Me.cbLine1.SelectedIndex > 0 Or Me.cbLine2.SelectedIndex > 0 Or Me.cbLine3.SelectedIndex > 0 Or Me.cbLine4.SelectedIndex > 0
 
         ' Print is enabled only with at least one selected row and at least one line other than
         ' None. cbLine_SelectedValueChanged applies the same rule, and the two must stay in step.
-        Me.btnPrint.Enabled = IIf(Me.dgSearch.SelectedRows.Count > 0 And isLineItem = True, True, False)
+        Me.btnPrint.Enabled = Me.dgSearch.SelectedRows.Count > 0 And isLineItem
 
     End Sub
 
@@ -758,7 +758,7 @@ Public Class frmBarcodePrinting
 
         Dim Printstring As String = ""
         Dim sJobTitle As String = ""
-        Dim iEmulationMode As Integer = 0
+        Dim RequiredHeight As Integer = 0
 
         ' Choices are saved and written to the INI file before the printer dialog, so they persist
         ' even if the user cancels. Load and ResetForm read them back by display text. The label
@@ -819,46 +819,46 @@ Public Class frmBarcodePrinting
 
         Select Case cbLine1.SelectedIndex
             Case 0 ' None
-                iEmulationMode += 0
+                RequiredHeight += 0
             Case 2, 3 ' Barcode
-                iEmulationMode += 12
-                iEmulationMode += 1
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else 'Text, Description
-                iEmulationMode += 3
-                iEmulationMode += 1
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine2.SelectedIndex
             Case 0 ' None
-                iEmulationMode += 0
+                RequiredHeight += 0
             Case 2, 3 ' Barcode
-                iEmulationMode += 12
-                iEmulationMode += 1
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else 'Text, Description
-                iEmulationMode += 3
-                iEmulationMode += 1
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine3.SelectedIndex
             Case 0 ' None
-                iEmulationMode += 0
+                RequiredHeight += 0
             Case 2, 3 ' Barcode
-                iEmulationMode += 12
-                iEmulationMode += 1
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else 'Text, Description
-                iEmulationMode += 3
-                iEmulationMode += 1
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Select Case cbLine4.SelectedIndex
             Case 0 ' None
-                iEmulationMode += 0
+                RequiredHeight += 0
             Case 2, 3 ' Barcode
-                iEmulationMode += 12
-                iEmulationMode += 1
+                RequiredHeight += BARCODE_HEIGHT
+                RequiredHeight += GAP
             Case Else 'Text, Description
-                iEmulationMode += 3
-                iEmulationMode += 1
+                RequiredHeight += TEXT_HEIGHT
+                RequiredHeight += GAP
         End Select
 
         Dim frmProgress As New frmProgress
@@ -897,7 +897,7 @@ Public Class frmBarcodePrinting
 
             ' Val reads leading digits only, so "12x" gives 12 copies and empty or non-numeric
             ' text gives 0. The box allows at most three characters, so the upper bound is 999.
-            Printstring = BarcodePrinting.ConstructRAW(CStr(Me.cbPrinterType.SelectedItem), CStr(Me.cbMediaType.SelectedItem), Common.config.BLP_LabelType, dgr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(Me.tbCopies.Text)), iEmulationMode)
+            Printstring = BarcodePrinting.ConstructRAW(CStr(Me.cbPrinterType.SelectedItem), CStr(Me.cbMediaType.SelectedItem), Common.config.BLP_LabelType, dgr, cbLine1, cbLine2, cbLine3, cbLine4, CInt(Val(Me.tbCopies.Text)), RequiredHeight)
 
             ' An empty string from ConstructRAW sends no job. Every other row is spooled as its
             ' own job with a numbered title.
@@ -933,9 +933,9 @@ Leave:
 
         On Error Resume Next
 
-        Dim isLineItem As Boolean = IIf(Me.cbLine1.SelectedIndex > 0 Or Me.cbLine2.SelectedIndex > 0 Or Me.cbLine3.SelectedIndex > 0 Or Me.cbLine4.SelectedIndex > 0, True, False)
+        Dim isLineItem As Boolean = Me.cbLine1.SelectedIndex > 0 Or Me.cbLine2.SelectedIndex > 0 Or Me.cbLine3.SelectedIndex > 0 Or Me.cbLine4.SelectedIndex > 0
 
-        Me.btnPrint.Enabled = IIf(Me.dgSearch.SelectedRows.Count > 0 And isLineItem = True, True, False)
+        Me.btnPrint.Enabled = Me.dgSearch.SelectedRows.Count > 0 And isLineItem
 
     End Sub
 
@@ -962,25 +962,25 @@ Leave:
                     Me.tsbLocations.Checked = False
                     Me.tsbStatus.Checked = False
                     Me.tsbItems.Checked = False
-                    Call ResetForm("Operators")
+                    Call ResetForm(LabelTypes._Operator)
                 Case "locations"
                     Me.tsbOperators.Checked = False
                     Me.tsbLocations.Checked = True
                     Me.tsbStatus.Checked = False
                     Me.tsbItems.Checked = False
-                    Call ResetForm("Locations")
+                    Call ResetForm(LabelTypes.Location)
                 Case "statuses"
                     Me.tsbOperators.Checked = False
                     Me.tsbLocations.Checked = False
                     Me.tsbStatus.Checked = True
                     Me.tsbItems.Checked = False
-                    Call ResetForm("Statuses")
+                    Call ResetForm(LabelTypes.Status)
                 Case Else '"items"
                     Me.tsbOperators.Checked = False
                     Me.tsbLocations.Checked = False
                     Me.tsbStatus.Checked = False
                     Me.tsbItems.Checked = True
-                    Call ResetForm("Item")
+                    Call ResetForm(LabelTypes.Item)
             End Select
 
         Catch ex As Exception
