@@ -43,16 +43,16 @@ Module VALVONIAComms
     Public Function VALVONIAErrNum2Str(ByVal ErrNum As Integer) As String
         On Error Resume Next
         Select Case ErrNum
-            Case 0 : VALVONIAErrNum2Str = "OK"
-            Case -1 : VALVONIAErrNum2Str = "Communications Error"
-            Case -2 : VALVONIAErrNum2Str = "Bad Parameter"
-            Case -3 : VALVONIAErrNum2Str = "Setup Error"
-            Case -4 : VALVONIAErrNum2Str = "Invalid Command Number"
-            Case -7 : VALVONIAErrNum2Str = "Command LRC Error"
-            Case -8 : VALVONIAErrNum2Str = "Received Character Error"
-            Case -9 : VALVONIAErrNum2Str = "General Error"
-            Case 2  : VALVONIAErrNum2Str = "File Not Found"
-            Case 5  : VALVONIAErrNum2Str = "Access Denied"
+            Case STATUS_OK : VALVONIAErrNum2Str = "OK"
+            Case COMMUNICATIONS_ERROR : VALVONIAErrNum2Str = "Communications Error"
+            Case BAD_PARAM : VALVONIAErrNum2Str = "Bad Parameter"
+            Case SETUP_ERROR : VALVONIAErrNum2Str = "Setup Error"
+            Case INVALID_COMMAND_NUMBER : VALVONIAErrNum2Str = "Invalid Command Number"
+            Case COMMAND_LRC_ERROR : VALVONIAErrNum2Str = "Command LRC Error"
+            Case RECEIVED_CHARACTER_ERROR : VALVONIAErrNum2Str = "Received Character Error"
+            Case GENERAL_ERROR : VALVONIAErrNum2Str = "General Error"
+            Case FILE_NOT_FOUND : VALVONIAErrNum2Str = "File Not Found"
+            Case ACCESS_DENIED : VALVONIAErrNum2Str = "Access Denied"
             Case Else : VALVONIAErrNum2Str = "Unknown Error"
         End Select
     End Function
@@ -63,7 +63,7 @@ Module VALVONIAComms
     ''' the records stay on the collector.
     ''' </summary>
     Public Function DoVALVONIAComms(ByVal frm As frmDataTransfer_VALVONIA) As Boolean
-        Dim rc, recidx, l, m As Integer
+        Dim rc, recordCount, l, m As Integer
         Dim bcData As Opticon.csp2.BarCodeDataPacket
         Dim dlo As String
         Dim tmpstr As String
@@ -71,7 +71,7 @@ Module VALVONIAComms
         Dim filebuf As String
 
         Try
-            recidx = 0
+            recordCount = 0
             l = 0
             m = 0
             DLFile = ""
@@ -171,12 +171,12 @@ Module VALVONIAComms
                         End While
                         ' Record count on the device. Zero takes the "no records" branch and
                         ' leaves the device untouched.
-                        recidx = Opticon.csp2.ReadData()
+                        recordCount = Opticon.csp2.ReadData()
 
                         If CommsAbort Then
                             DoVALVONIAComms = False : Exit Function
                         Else
-                            If recidx > 0 Then
+                            If recordCount > 0 Then
                                 Dim ldlg As DialogResult = DialogResult.Cancel
                                 If config.Ask4Ref Then
                                     Using autoEntry As New frmAutoEntry
@@ -199,7 +199,7 @@ Module VALVONIAComms
                                     DoVALVONIAComms = False : Exit Function
                                 End If
                                 .Message = "Downloading, please wait..."
-                                .pb1.Maximum = recidx
+                                .pb1.Maximum = recordCount
                                 .pb1.Value = 0
                                 .pb1.Visible = True
                                 .pb1.Invalidate()
@@ -215,7 +215,7 @@ Module VALVONIAComms
                                 ' stored when the next operator, location or item scan arrives, or
                                 ' when a status scan completes it. This way an item followed by a
                                 ' status is stored once, with that status.
-                                For idx As Integer = 0 To recidx - 1
+                                For idx As Integer = 0 To recordCount - 1
                                     'Do RFDev
                                     bcData = New Opticon.csp2.BarCodeDataPacket
                                     ' A failed packet read aborts mid-loop. Rows already stored
@@ -326,7 +326,7 @@ Module VALVONIAComms
                                 Else
                                     ' For example, 1 gives "1 record downloaded" and 5 gives "5
                                     ' records downloaded".
-                                    .Message = CStr(recidx) & " record" & IIf(recidx <> 1, "s", "") & " downloaded"
+                                    .Message = CStr(recordCount) & " record" & IIf(recordCount <> 1, "s", "") & " downloaded"
                                     Try
                                         If Not My.Computer.FileSystem.DirectoryExists(DLDir & "\HISTORY") Then MkDir(DLDir & "\HISTORY")
                                         DLFile = "VALVONIA_" & tmpstr & ".txt"
@@ -344,8 +344,7 @@ Module VALVONIAComms
                                     Opticon.csp2.Interrogate()
                                     ' Reached only after both the database and history writes. A
                                     ' non-zero result leaves the data on the device.
-                                    Dim clearresult As Integer = Opticon.csp2.ClearData()
-                                    If clearresult <> 0 Then
+                                    If Opticon.csp2.ClearData() <> 0 Then
                                         .Message = "Unable to clear VALVONIA data"
                                         DoVALVONIAComms = False : Exit Function
                                     End If
