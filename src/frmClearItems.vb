@@ -17,7 +17,7 @@ Public Class frmClearItems
         End If
     End Sub
 
-    Private Sub frmClear_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmClearItems_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         mask = True
         If Not OpenDB() Then
             Me.Close()

@@ -26,7 +26,7 @@ Public Class frmClearTransactions
         End If
     End Sub
 
-    Private Sub frmClear_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmClearTransactions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Open the database
         mask = True
         If OpenDB() = False Then
