@@ -46,7 +46,7 @@ Public Class frmBrowse4
 
         Dim dt As System.Data.DataTable = Nothing
         Dim tn As System.Windows.Forms.TreeNode
-        Dim SN, Version As String
+        Dim SN As String
         Dim dr As DataRowView
 
         Try
@@ -68,7 +68,6 @@ Public Class frmBrowse4
             tn = tv.Nodes(0)
             ' Loop over DefaultView, not the table rows, so the sort set above takes effect.
             For Each dr In dt.DefaultView
-                Version = dr("Version").ToString
                 SN = dr("ServerName").ToString()
                 ' An empty InstanceName means a default instance, so the host name stands alone.
                 ' Otherwise "HOST" and "SQLEXPRESS" become "HOST\SQLEXPRESS".

@@ -132,7 +132,7 @@ Public Class frmOptions
         ' Only the compact choice checks its file. If nothing is selected, ServerType keeps its
         ' old value while every other setting is still saved.
         Select Case cbServerType.SelectedIndex
-            Case 0
+            Case ServerTypes.SQLCE
                 With txtDBPath
                     ' A path of only spaces passes this length test but fails the File.Exists
                     ' check below.
@@ -145,7 +145,7 @@ Public Class frmOptions
                     End If
                 End With
                 config.ServerType = ServerTypes.SQLCE
-            Case 1
+            Case ServerTypes.DBENGINE
                 config.ServerType = ServerTypes.DBENGINE
         End Select
         ' Both sets of settings are saved whichever server type is chosen, so switching type later
@@ -248,8 +248,7 @@ Public Class frmOptions
         Dim frmBrowse As New frmBrowse4
         With frmBrowse
             .OpMode = frmBrowse4.BrowseMode.Servers
-            Dim dr As DialogResult = .ShowDialog
-            If dr = Windows.Forms.DialogResult.OK Then
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 tbSQLServerName.Text = .Selected
             End If
             .Close()
@@ -273,8 +272,7 @@ Public Class frmOptions
             .SQLUsername = tbSQLUsername.Text
             .SQLPassword = tbSQLPassword.Text
 
-            Dim dr As DialogResult = .ShowDialog
-            If dr = Windows.Forms.DialogResult.OK Then
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 tbSQLDatabaseName.Text = .Selected
             End If
             .Close()
