@@ -86,6 +86,6 @@ Public Class frmAddEditItems
     Private Sub MyTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbItemCode.TextChanged
         ' A whitespace-only code keeps Ok disabled, matching the trim above, so a confirmed code
         ' is never empty.
-        btnOk.Enabled = IIf(tbItemCode.Text.Trim.Length = 0, False, True)
+        btnOk.Enabled = tbItemCode.Text.Trim.Length <> 0
     End Sub
 End Class

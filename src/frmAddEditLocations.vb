@@ -57,6 +57,6 @@ Public Class frmAddEditLocations
 
     Private Sub MyTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbLocationCode.TextChanged
         ' Whitespace-only codes keep Ok disabled, so a confirmed code is never empty.
-        btnOk.Enabled = IIf(tbLocationCode.Text.Trim.Length = 0, False, True)
+        btnOk.Enabled = tbLocationCode.Text.Trim.Length <> 0
     End Sub
 End Class

@@ -54,7 +54,7 @@ Public Class frmAddEditOperators
 
     Private Sub MyTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbOperatorCode.TextChanged, tbDescription.TextChanged
         ' Only the operator code counts. Whitespace alone leaves OK disabled.
-        btnOk.Enabled = IIf(tbOperatorCode.Text.Trim.Length = 0, False, True)
+        btnOk.Enabled = tbOperatorCode.Text.Trim.Length <> 0
     End Sub
 
 #End Region

@@ -54,7 +54,7 @@ Public Class frmAddEditStatus
 
     Private Sub MyTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbStatusCode.TextChanged
         ' A code of only spaces keeps OK disabled. Description edits are not watched.
-        btnOk.Enabled = IIf(tbStatusCode.Text.Trim.Length = 0, False, True)
+        btnOk.Enabled = tbStatusCode.Text.Trim.Length <> 0
     End Sub
 
 #End Region

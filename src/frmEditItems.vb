@@ -29,8 +29,8 @@ Public Class frmEditItems
     Private Sub dgGrid_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgGrid.SelectionChanged
         On Error Resume Next
         ' Editing works on exactly one row, while deleting accepts any number.
-        btnEdit.Enabled = CBool(IIf(dgGrid.SelectedRows.Count = 1, True, False))
-        btnDelete.Enabled = CBool(IIf(dgGrid.SelectedRows.Count > 0, True, False))
+        btnEdit.Enabled = (dgGrid.SelectedRows.Count = 1)
+        btnDelete.Enabled = dgGrid.SelectedRows.Count > 0
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -38,8 +38,7 @@ Public Class frmEditItems
 
         Dim msg As String = "Continuing will permanently delete the selected items ! " & vbCrLf & vbCrLf
         Dim row As DataGridViewRow
-        Dim cnt As Integer = dgGrid.SelectedRows.Count
-        If MsgBox(msg & (cnt.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected") & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected items") = MsgBoxResult.No Then Exit Sub
+        If MsgBox(msg & (dgGrid.SelectedRows.Count.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected") & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected items") = MsgBoxResult.No Then Exit Sub
 
         For Each row In dgGrid.SelectedRows
             ' Deleting stops at the first failure. Rows after it are kept, and the grid is still

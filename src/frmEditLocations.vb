@@ -25,8 +25,8 @@ Public Class frmEditLocations
 
     Private Sub dgGrid_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgGrid.SelectionChanged
         On Error Resume Next
-        btnEdit.Enabled = IIf(dgGrid.SelectedRows.Count = 1, True, False)
-        btnDelete.Enabled = IIf(dgGrid.SelectedRows.Count > 0, True, False)
+        btnEdit.Enabled = (dgGrid.SelectedRows.Count = 1)
+        btnDelete.Enabled = dgGrid.SelectedRows.Count > 0
 
     End Sub
 

@@ -33,8 +33,8 @@ Public Class frmEditOperators
     Private Sub dgGrid_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgGrid.SelectionChanged
         On Error Resume Next
         ' Edit needs exactly one row, while Delete accepts any number.
-        btnEdit.Enabled = IIf(dgGrid.SelectedRows.Count = 1, True, False)
-        btnDelete.Enabled = IIf(dgGrid.SelectedRows.Count > 0, True, False)
+        btnEdit.Enabled = (dgGrid.SelectedRows.Count = 1)
+        btnDelete.Enabled = dgGrid.SelectedRows.Count > 0
     End Sub
 
 #Region "Delete Operator"
@@ -43,10 +43,8 @@ Public Class frmEditOperators
 
         ' Ask The User If They Really Want To Delete The Selected Rows
         Dim msg As String = "Continuing will permanently delete the selected Operators! " & vbCrLf & vbCrLf
-        Dim rowcount As Integer = dgGrid.SelectedRows.Count
         ' Reads "1 row has been selected" or, for example, "3 rows have been selected".
-        Dim t As Integer = MsgBox(msg & rowcount.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected Operators")
-        If t = MsgBoxResult.No Then Exit Sub
+        If MsgBox(msg & dgGrid.SelectedRows.Count.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected Operators") = MsgBoxResult.No Then Exit Sub
         Dim r As DataGridViewRow
         ' Stops at the first failed delete. Rows already deleted stay deleted, and the grid is
         ' refreshed either way.

@@ -30,17 +30,15 @@ Public Class frmEditStatus
     Private Sub dgGrid_SelectionChanged(sender As Object, e As System.EventArgs) Handles dgGrid.SelectionChanged
         On Error Resume Next
         ' Edit works on exactly one row, while Delete accepts any number of selected rows.
-        btnEdit.Enabled = IIf(dgGrid.SelectedRows.Count = 1, True, False)
-        btnDelete.Enabled = IIf(dgGrid.SelectedRows.Count > 0, True, False)
+        btnEdit.Enabled = (dgGrid.SelectedRows.Count = 1)
+        btnDelete.Enabled = dgGrid.SelectedRows.Count > 0
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As System.EventArgs) Handles btnDelete.Click
         If dgGrid.SelectedRows.Count = 0 Then Exit Sub
 
         Dim message As String = "Continuing will permanently delete the selected status ! " & vbCrLf & vbCrLf
-        Dim mycount As Integer = dgGrid.SelectedRows.Count
-        Dim answer As Integer = MsgBox(message & mycount.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected status")
-        If answer = vbNo Then Exit Sub
+        If MsgBox(message & dgGrid.SelectedRows.Count.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbCrLf & vbCrLf & "ARE YOU SURE?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "DELETE selected status") = vbNo Then Exit Sub
 
         Dim row As DataGridViewRow
 
@@ -130,8 +128,7 @@ Public Class frmEditStatus
             frm.Info.IDX = ""
             frm.Info.StatusCode = ""
             frm.Info.Description = ""
-            Dim res As DialogResult = frm.ShowDialog
-            If res = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            If frm.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
             If AddStatus(frm.Info.IDX, frm.Info.StatusCode, frm.Info.Description) Then
                 PopulateGrid()
                 ' Runs after PopulateGrid, because the reload replaces every row.
@@ -148,8 +145,7 @@ Public Class frmEditStatus
             frm.Info.IDX = row.Cells("IDX").Value.ToString
             frm.Info.StatusCode = row.Cells("Status Code").Value.ToString
             frm.Info.Description = row.Cells("Description").Value.ToString
-            Dim res As DialogResult = frm.ShowDialog
-            If res = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            If frm.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
             If UpdateStatus(frm.Info.IDX, frm.Info.StatusCode, frm.Info.Description) Then
                 PopulateGrid()
                 SelectIDX(frm.Info.IDX)

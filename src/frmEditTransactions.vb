@@ -31,8 +31,8 @@ Public Class frmEditTransactions
     Private Sub dgGrid_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgGrid.SelectionChanged
         On Error Resume Next
         ' Edit needs exactly one selected row; Delete needs at least one.
-        btnEdit.Enabled = IIf(dgGrid.SelectedRows.Count = 1, True, False)
-        btnDelete.Enabled = IIf(dgGrid.SelectedRows.Count > 0, True, False)
+        btnEdit.Enabled = (dgGrid.SelectedRows.Count = 1)
+        btnDelete.Enabled = dgGrid.SelectedRows.Count > 0
     End Sub
 
 
@@ -42,8 +42,7 @@ Public Class frmEditTransactions
         End If
         Dim strtext As String = "Continuing will permanently delete the selected transactions ! " & vbNewLine & vbNewLine
         Dim r As DataGridViewRow
-        Dim selected As Integer = dgGrid.SelectedRows.Count
-        If MsgBox(strtext & selected.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbNewLine & vbNewLine & "ARE YOU SURE?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "DELETE selected transactions") = MsgBoxResult.No Then Exit Sub
+        If MsgBox(strtext & dgGrid.SelectedRows.Count.ToString & " row" & IIf(dgGrid.SelectedRows.Count = 1, " has", "s have") & " been selected" & vbNewLine & vbNewLine & "ARE YOU SURE?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "DELETE selected transactions") = MsgBoxResult.No Then Exit Sub
         ' Deletion stops at the first failed row, so rows deleted before it stay deleted and the
         ' grid is still reloaded.
         For Each r In dgGrid.SelectedRows
@@ -102,8 +101,6 @@ Public Class frmEditTransactions
                 .DefaultCellStyle.Format = "dd/MM/yyyy HH:mm:ss"
                 .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             End With
-            Dim redBack As Color
-            redBack = Color.AliceBlue
             .ClearSelection()
             .ResumeLayout()
         End With
