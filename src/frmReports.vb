@@ -108,7 +108,7 @@ Public Class frmReports
                 Case "ComboBox"
                     ctrl.Text = ""
                     ' Text is cleared as well as SelectedIndex because these combos accept typed
-                    ' text, and the typed text is what CreateSELECTstring reads.
+                    ' text, and the typed text is what CreateWHEREstring reads.
                     ctrl.SelectedIndex = -1
                 Case "DateTimePicker"
                     ctrl.Value = DateTime.Now
@@ -127,7 +127,7 @@ Public Class frmReports
 
     ''' <summary>
     ''' Sets which filter controls are usable for each report. Enabled is more than a visual state
-    ''' here. CreateSELECTstring reads only enabled controls, so text left in a disabled control
+    ''' here. CreateWHEREstring reads only enabled controls, so text left in a disabled control
     ''' never reaches the query. Every case sets every label and control explicitly, so a new filter
     ''' control must be added to all cases. An index with no case leaves the previous state in
     ''' place.
@@ -348,7 +348,7 @@ Public Class frmReports
         ' set up for report
         Dim sql As String = ""
         ' hr collects the readable filter description printed in each report's txtReportCriteria,
-        ' and sql collects the WHERE body. Both start empty and are filled by CreateSELECTstring.
+        ' and sql collects the WHERE body. Both start empty and are filled by CreateWHEREstring.
         Dim hr As String = ""
 
         Try
@@ -364,7 +364,7 @@ Public Class frmReports
                         ' reconstruct SQL string
                         Dim sql_ops As String = "SELECT OperatorCode, Description FROM Operators "
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr)
+                        CreateWHEREstring(sql, hr)
                         ' add if necessary
                         If sql.Length > 0 Then sql_ops &= "WHERE " & sql
                         ' finish off the SQL statement
@@ -434,7 +434,7 @@ Public Class frmReports
                         ' reconstruct SQL string
                         Dim sql_locs As String = "SELECT l.LocationCode,l.Description FROM Locations l "
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr)
+                        CreateWHEREstring(sql, hr)
                         ' add if necessary
                         If sql.Length > 0 Then sql_locs &= "WHERE " & sql
                         ' finish off the SQL statement
@@ -495,7 +495,7 @@ Public Class frmReports
                         ' reconstruct SQL string
                         Dim sql_items As String = "SELECT i.ItemCode,i.Description,i.AF1,i.AF2,i.AF3,i.AF4 FROM Items i "
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr)
+                        CreateWHEREstring(sql, hr)
                         ' add if necessary
                         If sql.Length > 0 Then sql_items &= "WHERE " & sql
                         ' finish off the SQL statement
@@ -574,7 +574,7 @@ Public Class frmReports
                         ' reconstruct SQL string
                         Dim sql_status As String = "SELECT StatusCode,Description FROM Status "
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr)
+                        CreateWHEREstring(sql, hr)
                         ' add if necessary
                         If sql.Length > 0 Then sql_status &= "WHERE " & sql
                         ' finish off the SQL statement
@@ -666,7 +666,7 @@ Public Class frmReports
                         ' query already mixes T and t for the same alias, so t. resolves here too.
                         ' Without the prefix, LocationCode, ItemCode and the other codes would be
                         ' ambiguous against the joined lookup tables.
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
 
                         ' add if necessary
                         If sql.Length > 0 Then sql_CurrentLocationByItem &= " WHERE " & sql
@@ -747,7 +747,7 @@ Public Class frmReports
                                                                   "LEFT JOIN Items I ON I.ItemCode = T.ItemCode"
 
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
                         ' add if necessary
                         If sql.Length > 0 Then sql_CurrentLocationByLocation &= " WHERE " & sql
                         ' finish off the SQL statement
@@ -826,7 +826,7 @@ Public Class frmReports
                                                              "LEFT JOIN Items I ON I.ItemCode = t.ItemCode "
 
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
                         ' add if necessary
                         If sql.Length > 0 Then sql_ItemStatusByItem &= " WHERE " & sql
                         ' finish off the SQL statement
@@ -905,7 +905,7 @@ Public Class frmReports
 
 
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
                         ' add if necessary
                         If sql.Length > 0 Then sql_ItemStatusByLocation &= " WHERE " & sql
                         ' finish off the SQL statement
@@ -976,7 +976,7 @@ Public Class frmReports
                                                          "LEFT JOIN Items I ON I.ItemCode = t.ItemCode "
 
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
                         ' add if necessary
                         If sql.Length > 0 Then sql_RawTrxByitem &= " WHERE " & sql
                         ' finish off the SQL statement
@@ -1050,7 +1050,7 @@ Public Class frmReports
 
 
                         ' check if where clause is necessary
-                        CreateSELECTstring(sql, hr, force_std_prefix:=True)
+                        CreateWHEREstring(sql, hr, force_std_prefix:=True)
                         ' add if necessary
                         If sql.Length > 0 Then sql_TrxByLocation &= " WHERE " & sql
                         ' finish off the SQL statement
@@ -1137,14 +1137,14 @@ EndIt:
     ''' serial, reference, location, item, AF1 to AF4, status, then dates. Returns True on every
     ''' path, and callers ignore the result.
     ''' </summary>
-    Private Function CreateSELECTstring(ByRef sql As String, ByRef hr As String, Optional ByVal force_std_prefix As Boolean = False) As Boolean
+    Private Function CreateWHEREstring(ByRef sql As String, ByRef hr As String, Optional ByVal force_std_prefix As Boolean = False) As Boolean
         ' With On Error Resume Next, a failing statement is skipped and the following ones still
         ' run.
         On Error Resume Next
         ' these function params contain the sql string passed to it
         ' and the "criteria" string used in reports
 
-        Dim strQ As String = ""
+        Dim strOperator As String = ""
 
         With cbOPID
             If .Enabled Then
@@ -1155,7 +1155,7 @@ EndIt:
                     ' become '%' at the end of the function. For example, "AB*" gives OperatorCode
                     ' Like 'AB%'. Without a '*' the match is an exact '=', where '%' and '_' are
                     ' literal. With Like, a typed '%' or '_' also acts as a wildcard.
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     ' This is the same empty-string test. " AND " goes only between clauses, so
                     ' the first filter has no leading AND.
                     If sql <> Nothing Then sql &= " AND "
@@ -1163,11 +1163,11 @@ EndIt:
                     ' the transaction reports the t. prefix keeps OperatorCode from being
                     ' ambiguous, because the joined Operators table has it too. The list reports
                     ' query one table and take no prefix.
-                    sql &= IIf(force_std_prefix, "t.", "") & "OperatorCode " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "OperatorCode " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
                     ' hr keeps the raw text, with the single quote and any '*', because it is only
                     ' printed and never executed.
-                    hr &= "Operator " & strQ & " '" & .Text & "'"
+                    hr &= "Operator " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
@@ -1176,33 +1176,33 @@ EndIt:
         With cbSerialNo
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= IIf(force_std_prefix, "t.", "") & "SerialNo " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "SerialNo " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= "SerialNo " & strQ & " '" & .Text & "'"
+                    hr &= "SerialNo " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbRef
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= IIf(force_std_prefix, "t.", "") & "Ref " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "Ref " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= "Reference " & strQ & " '" & .Text & "'"
+                    hr &= "Reference " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbLocation
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= IIf(force_std_prefix, "t.", "") & "LocationCode " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "LocationCode " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= "Location Code " & strQ & " '" & .Text & "'"
+                    hr &= "Location Code " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
@@ -1211,73 +1211,73 @@ EndIt:
         With cbItem
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= IIf(force_std_prefix, "t.", "") & "ItemCode " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "ItemCode " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= "Item " & strQ & " '" & .Text & "'"
+                    hr &= "Item " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbAF1
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
                     ' The AF columns belong to Items and are always written as i.AFn, whatever
                     ' force_std_prefix says. This works only because every report that enables
                     ' cbAF1 to cbAF4 aliases Items as i (List Items) or I (the transaction
                     ' reports). Enabling these combos for a report without that alias would give
                     ' an unknown column.
-                    sql &= "i.AF1 " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= "i.AF1 " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
                     ' The criteria text uses the label, which Load may have replaced with the
                     ' configured field name cut to 20 characters.
-                    hr &= lblAF1.Text & " " & strQ & " '" & .Text & "'"
+                    hr &= lblAF1.Text & " " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbAF2
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= "i.AF2 " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= "i.AF2 " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= lblAF2.Text & " " & strQ & " '" & .Text & "'"
+                    hr &= lblAF2.Text & " " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbAF3
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= "i.AF3 " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= "i.AF3 " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= lblAF3.Text & " " & strQ & " '" & .Text & "'"
+                    hr &= lblAF3.Text & " " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbAF4
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= "i.AF4 " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= "i.AF4 " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= lblAF4.Text & " " & strQ & " '" & .Text & "'"
+                    hr &= lblAF4.Text & " " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
         With cbStatus
             If .Enabled Then
                 If .Text <> Nothing Then
-                    strQ = IIf(Not .Text.Contains("*"), "=", "Like")
+                    strOperator = IIf(Not .Text.Contains("*"), "=", "Like")
                     If sql <> Nothing Then sql &= " AND "
-                    sql &= IIf(force_std_prefix, "t.", "") & "StatusCode " & strQ & " '" & .Text.Replace("'", "''") & "'"
+                    sql &= IIf(force_std_prefix, "t.", "") & "StatusCode " & strOperator & " '" & .Text.Replace("'", "''") & "'"
                     If hr <> Nothing Then hr &= ", "
-                    hr &= "Status " & strQ & " '" & .Text & "'"
+                    hr &= "Status " & strOperator & " '" & .Text & "'"
                 End If
             End If
         End With
